@@ -1,0 +1,255 @@
+Option Strict On
+Option Explicit On
+
+Imports Oracle.DataAccess.Client
+
+Namespace Global.clsYOSAN
+
+    '**********************************************************
+    '*　予算(YOSAN) アクセスクラス
+    '*　日別の予算行(会社, 店舗, 区分, コード, 日付)を読み書きする。
+    '**********************************************************
+    Public Class mclsYOSAN
+
+#Region " 定義 "
+        '* 予算明細(1 行分)
+        Public Structure udtYOSAN
+            Public mintYMD As Integer           '日付(yyyyMMdd)、月集計では年月(yyyyMM)
+            Public mdecURIAGE As Decimal        '売上
+            Public mdecSIIRE As Decimal         '仕入
+            Public mdecARARI As Decimal         '粗利
+            Public mdecZAIKO As Decimal         '在庫
+            Public mdecURIAGE1 As Decimal       '売変額
+            Public mdecARITU As Decimal         '粗利率
+        End Structure
+
+        ' 画面は グリッド行番号で mudtYOSAN(行) を参照するので、配列は縮めず大きめに持つ。
+        Private Const C_int明細MAX As Integer = 9999
+
+        Public mcnnMate As OracleConnection
+        Public mobjcommDB As clsCommDB.mclsCommDB
+        Public mtrnOracle As OracleTransaction
+        Public mbln有効() As Boolean
+
+        Public mintKAISYA As Integer            '会社
+        Public mintTENPO As Integer             '店舗
+        Public mintKUBN As Integer              '区分 1:部門 2:仕入先 3:担当者 4:店舗 5:バイヤー
+        Public mintYYYYMM As Integer            '予算年月
+        Public mintDate_F As Integer            '期間(自)
+        Public mintDate_T As Integer            '期間(至)
+        Public mlngCD As Long                   'コード
+        Public mintTNMTNO As Integer            '端末
+        Public mstrPGMID As String = ""         'プログラムID
+
+        Public mudtYOSAN(C_int明細MAX) As udtYOSAN
+#End Region
+
+#Region " クリア "
+        '**********************************************************
+        '*　処理概要： 明細(0) とコードのクリア
+        '**********************************************************
+        Public Sub sub_Clear_All()
+            If mudtYOSAN Is Nothing OrElse mudtYOSAN.Length = 0 Then ReDim mudtYOSAN(0)
+            mudtYOSAN(0) = New udtYOSAN
+            mlngCD = 0
+        End Sub
+#End Region
+
+#Region " 予算取得 "
+        '**********************************************************
+        '*　処理概要： 期間(mintDate_F ～ mintDate_T)の日別予算を dtbTable に読込
+        '*　　　　　　 列 CD, YMD, URIAGE, SIIRE, ARARI, ZAIKO, BAIHEN(=URIAGE1)
+        '*　戻　り値： True 読込OK(0 件含む) / False DBエラー
+        '**********************************************************
+        Public Function Fnc予算取得_SN(ByVal dtbTable As DataTable) As Boolean
+            Dim strSQL As String = "SELECT CD, YMD, URIAGE, SIIRE, ARARI, ZAIKO, URIAGE1 AS BAIHEN" &
+                " FROM YOSAN" &
+                " WHERE KAISYA = :KAISYA AND TENPO = :TENPO AND KUBN = :KUBN" &
+                " AND YMD BETWEEN :DATE_F AND :DATE_T" &
+                " ORDER BY CD, YMD"
+            Try
+                Using cmd As New OracleCommand(strSQL, mcnnMate)
+                    subParam_Set(cmd, mintDate_F, mintDate_T)
+                    Dim rdr As OracleDataReader = cmd.ExecuteReader()
+                    Try
+                        dtbTable.Load(rdr)
+                    Finally
+                        rdr.Close()
+                    End Try
+                End Using
+                Return True
+            Catch ex As Exception
+                mobjcommDB.psbログ出力ERR("clsYOSAN.Fnc予算取得_SN", strSQL, ex)
+                Return False
+            End Try
+        End Function
+
+        '**********************************************************
+        '*　処理概要： 予算の存在チェック(会社, 店舗, 区分, 予算月の期間)
+        '*　引　　数： lngCD  0:全コード / 0 以外:そのコードのみ
+        '*　戻　り値： True 有り / False 無し(またはDBエラー)
+        '**********************************************************
+        Public Function fncYOSAN_Check(ByVal lngCD As Long) As Boolean
+            Dim intF As Integer, intT As Integer
+            Dim strSQL As String = "SELECT COUNT(*) FROM YOSAN" &
+                " WHERE KAISYA = :KAISYA AND TENPO = :TENPO AND KUBN = :KUBN" &
+                " AND YMD BETWEEN :DATE_F AND :DATE_T"
+            If lngCD <> 0 Then strSQL &= " AND CD = :CD"
+            fnc期間_Get(intF, intT)
+            Try
+                Using cmd As New OracleCommand(strSQL, mcnnMate)
+                    subParam_Set(cmd, intF, intT)
+                    If lngCD <> 0 Then cmd.Parameters.Add(New OracleParameter("CD", CInt(lngCD)))
+                    Return CLng(cmd.ExecuteScalar()) > 0
+                End Using
+            Catch ex As Exception
+                mobjcommDB.psbログ出力ERR("clsYOSAN.fncYOSAN_Check", strSQL, ex)
+                Return False
+            End Try
+        End Function
+
+        '**********************************************************
+        '*　処理概要： mlngCD の予算月合計を mudtYOSAN(intIdx) に取得
+        '*　戻　り値： True 読込OK(予算無しは 0) / False DBエラー
+        '**********************************************************
+        Public Function fnc予算_get(ByVal intIdx As Integer) As Boolean
+            Dim intF As Integer, intT As Integer
+            Dim strSQL As String = "SELECT COALESCE(SUM(URIAGE),0) AS URIAGE, COALESCE(SUM(SIIRE),0) AS SIIRE," &
+                " COALESCE(SUM(ARARI),0) AS ARARI, COALESCE(SUM(ZAIKO),0) AS ZAIKO, COALESCE(SUM(URIAGE1),0) AS URIAGE1" &
+                " FROM YOSAN" &
+                " WHERE KAISYA = :KAISYA AND TENPO = :TENPO AND KUBN = :KUBN AND CD = :CD" &
+                " AND YMD BETWEEN :DATE_F AND :DATE_T"
+            Dim udtW As New udtYOSAN
+
+            If mudtYOSAN Is Nothing Then ReDim mudtYOSAN(intIdx)
+            If intIdx > UBound(mudtYOSAN) Then ReDim Preserve mudtYOSAN(intIdx)
+
+            udtW.mintYMD = fnc期間_Get(intF, intT)
+            Try
+                Using cmd As New OracleCommand(strSQL, mcnnMate)
+                    subParam_Set(cmd, intF, intT)
+                    cmd.Parameters.Add(New OracleParameter("CD", CInt(mlngCD)))
+                    Dim rdr As OracleDataReader = cmd.ExecuteReader()
+                    Try
+                        If rdr.Read() Then
+                            udtW.mdecURIAGE = Convert.ToDecimal(rdr("URIAGE"))
+                            udtW.mdecSIIRE = Convert.ToDecimal(rdr("SIIRE"))
+                            udtW.mdecARARI = Convert.ToDecimal(rdr("ARARI"))
+                            udtW.mdecZAIKO = Convert.ToDecimal(rdr("ZAIKO"))
+                            udtW.mdecURIAGE1 = Convert.ToDecimal(rdr("URIAGE1"))
+                        End If
+                    Finally
+                        rdr.Close()
+                    End Try
+                End Using
+            Catch ex As Exception
+                mobjcommDB.psbログ出力ERR("clsYOSAN.fnc予算_get", strSQL, ex)
+                mudtYOSAN(intIdx) = udtW
+                Return False
+            End Try
+
+            ' 粗利率は画面と同じく 売上・粗利とも正の時のみ、上限 999
+            If udtW.mdecURIAGE > 0 And udtW.mdecARARI > 0 Then
+                udtW.mdecARITU = Math.Min(Math.Round(udtW.mdecARARI / udtW.mdecURIAGE * 100, 2), 999D)
+            End If
+            mudtYOSAN(intIdx) = udtW
+            Return True
+        End Function
+#End Region
+
+#Region " 更新 "
+        '**********************************************************
+        '*　処理概要： 新規(日別 1 行)の INSERT 文
+        '**********************************************************
+        Public Function FncYOSAN_Insert_SQL() As String
+            Return "INSERT INTO YOSAN" &
+                " (KAISYA, TENPO, KUBN, CD, YMD, URIAGE, SIIRE, ARARI, ZAIKO, URIAGE1, ARITU, TNMTNO, PGMID, UPD_YMD, UPD_HMS)" &
+                " VALUES (:KAISYA, :TENPO, :KUBN, :CD, :YMD, :URIAGE, :SIIRE, :ARARI, :ZAIKO, :URIAGE1, :ARITU, :TNMTNO, :PGMID," &
+                " " & C_strUPD_YMD & ", " & C_strUPD_HMS & ")"
+        End Function
+
+        '**********************************************************
+        '*　処理概要： 変更(日別 1 行)の UPDATE 文
+        '**********************************************************
+        Public Function FncYosan_UpDate_SQL_SN() As String
+            Return "UPDATE YOSAN SET" &
+                " URIAGE = :URIAGE, SIIRE = :SIIRE, ARARI = :ARARI, ZAIKO = :ZAIKO, URIAGE1 = :URIAGE1, ARITU = :ARITU," &
+                " TNMTNO = :TNMTNO, PGMID = :PGMID, UPD_YMD = " & C_strUPD_YMD & ", UPD_HMS = " & C_strUPD_HMS &
+                " WHERE KAISYA = :KAISYA AND TENPO = :TENPO AND KUBN = :KUBN AND CD = :CD AND YMD = :YMD"
+        End Function
+
+        ' 更新日付・時刻はデータベースの時計から
+        Private Const C_strUPD_YMD As String = "CAST(TO_CHAR(CURRENT_TIMESTAMP,'YYYYMMDD') AS INTEGER)"
+        Private Const C_strUPD_HMS As String = "CAST(TO_CHAR(CURRENT_TIMESTAMP,'HH24MISS') AS INTEGER)"
+
+        '**********************************************************
+        '*　処理概要： 更新 SQL を mtrnOracle の中で実行(値は mlngCD, mudtYOSAN(0))
+        '*　戻　り値： True 正常 / False エラー(ログ出力、ロールバック済み)
+        '**********************************************************
+        Public Function FncSQL_write_Exec_No(ByVal strSQL As String) As Boolean
+            Try
+                Using cmd As New OracleCommand(strSQL, mcnnMate)
+                    cmd.Transaction = mtrnOracle
+                    With mudtYOSAN(0)
+                        Dim objPara As Object(,) = {
+                            {"KAISYA", mintKAISYA}, {"TENPO", mintTENPO}, {"KUBN", mintKUBN}, {"CD", CInt(mlngCD)},
+                            {"YMD", .mintYMD}, {"URIAGE", .mdecURIAGE}, {"SIIRE", .mdecSIIRE}, {"ARARI", .mdecARARI},
+                            {"ZAIKO", .mdecZAIKO}, {"URIAGE1", .mdecURIAGE1}, {"ARITU", Math.Round(.mdecARITU, 2)},
+                            {"TNMTNO", mintTNMTNO}, {"PGMID", If(mstrPGMID, "")}}
+                        For i As Integer = 0 To objPara.GetUpperBound(0)
+                            ' SQL に有る変数だけを渡す
+                            If System.Text.RegularExpressions.Regex.IsMatch(strSQL, ":" & CStr(objPara(i, 0)) & "\b") Then
+                                cmd.Parameters.Add(New OracleParameter(CStr(objPara(i, 0)), objPara(i, 1)))
+                            End If
+                        Next
+                    End With
+                    cmd.ExecuteNonQuery()
+                End Using
+                Return True
+            Catch ex As Exception
+                mobjcommDB.psbログ出力ERR("clsYOSAN.FncSQL_write_Exec_No", strSQL, ex)
+                Try
+                    If mtrnOracle IsNot Nothing Then mtrnOracle.Rollback()
+                Catch
+                End Try
+                Return False
+            End Try
+        End Function
+#End Region
+
+#Region " 共通 "
+        ' 会社・店舗・区分と期間の変数を設定
+        Private Sub subParam_Set(ByVal cmd As OracleCommand, ByVal intF As Integer, ByVal intT As Integer)
+            cmd.Parameters.Add(New OracleParameter("KAISYA", mintKAISYA))
+            cmd.Parameters.Add(New OracleParameter("TENPO", mintTENPO))
+            cmd.Parameters.Add(New OracleParameter("KUBN", mintKUBN))
+            cmd.Parameters.Add(New OracleParameter("DATE_F", intF))
+            cmd.Parameters.Add(New OracleParameter("DATE_T", intT))
+        End Sub
+
+        '**********************************************************
+        '*　処理概要： 予算月の期間。mintDate_F ～ mintDate_T が設定済みで mintYYYYMM を含む
+        '*　　　　　　 (または mintYYYYMM 未設定)ならその期間、それ以外は mintYYYYMM の暦月。
+        '*　戻　り値： 年月(yyyyMM)
+        '**********************************************************
+        Private Function fnc期間_Get(ByRef intF As Integer, ByRef intT As Integer) As Integer
+            If mintDate_F > 0 AndAlso mintDate_T >= mintDate_F AndAlso
+               (mintYYYYMM = 0 OrElse (mintDate_F \ 100 <= mintYYYYMM AndAlso mintYYYYMM <= mintDate_T \ 100)) Then
+                intF = mintDate_F
+                intT = mintDate_T
+                Return If(mintYYYYMM = 0, mintDate_T \ 100, mintYYYYMM)
+            End If
+            Dim intYYYY As Integer = mintYYYYMM \ 100, intMM As Integer = mintYYYYMM Mod 100
+            If intYYYY < 1 Or intYYYY > 9999 Or intMM < 1 Or intMM > 12 Then
+                intF = 0 : intT = 0
+            Else
+                intF = mintYYYYMM * 100 + 1
+                intT = mintYYYYMM * 100 + Date.DaysInMonth(intYYYY, intMM)
+            End If
+            Return mintYYYYMM
+        End Function
+#End Region
+
+    End Class
+
+End Namespace
