@@ -429,11 +429,13 @@ Partial Public Class mFrmH8110MT
         'Commonステータス が正常の場合実行
         If gobjCommDB.pfc共通開始() = False Then
             MsgBox("プログラム開始できませんでした。強制終了します。")
+            End
             Exit Sub
         End If
 
         If gobjCommDB.pfcDBOpen() = False Then
             MsgBox("データベースに接続できませんでした。強制終了します。")
+            End
             Exit Sub
         End If
         ' The screen and every data object below share one connection instance.
