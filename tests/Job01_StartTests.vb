@@ -28,13 +28,19 @@ Public Class Job01_StartTests
         Dim strCnn = GetProfile("Xmlオラクル")
         SetProfile("Xmlオラクル", strCnn.Replace("55432", "1"))
         Try
-            ' 起動コマンドと同じく別プロセスで開き、メッセージに Enter で答える
-            Dim psi As New ProcessStartInfo("mono", "H8110MT.exe") With {.WorkingDirectory = Dir, .UseShellExecute = False}
-            psi.EnvironmentVariables("MONO_IOMAP") = "all"
-            Using prc = Process.Start(psi)
-                Dim xdo = Process.Start("xdotool", "search --sync --name ^H8110MT$ windowfocus --sync %1 key Return")
-                Assert.True(xdo.WaitForExit(30000))
-                Assert.True(prc.WaitForExit(15000))
+            ' 起動コマンドと同じく別プロセスで、専用の画面(Xvfb :77)に開き、メッセージに Enter で答える
+            Using xvfb = Process.Start("Xvfb", ":77 -screen 0 1280x1024x24")
+                Dim psi As New ProcessStartInfo("mono", "H8110MT.exe") With {.WorkingDirectory = Dir, .UseShellExecute = False}
+                psi.EnvironmentVariables("MONO_IOMAP") = "all"
+                psi.EnvironmentVariables("DISPLAY") = ":77"
+                Threading.Thread.Sleep(1000)
+                Using prc = Process.Start(psi)
+                    Dim xdo As New ProcessStartInfo("xdotool", "search --sync --name ^H8110MT$ windowfocus --sync %1 key Return") With {.UseShellExecute = False}
+                    xdo.EnvironmentVariables("DISPLAY") = ":77"
+                    Assert.True(Process.Start(xdo).WaitForExit(30000))
+                    Assert.True(prc.WaitForExit(15000))
+                End Using
+                xvfb.Kill()
             End Using
         Finally
             SetProfile("Xmlオラクル", strCnn)
