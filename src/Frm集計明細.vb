@@ -95,7 +95,7 @@ Namespace Global.Frm集計明細
         '*　処理概要： 集計 SQL を実行して gudtOutTable_n に格納し、画面を閉じる
         '**********************************************************
         Private Sub sub集計実行()
-            Dim dtbOut As New DataTable
+            Dim dtbOut As DataTable = Nothing
             Dim lstPara As New List(Of OracleParameter)
             Dim strSQL As String = ""
             Dim objCommDB As New clsCommDB.mclsCommDB
@@ -106,27 +106,14 @@ Namespace Global.Frm集計明細
                 strSQL = FncSQL作成(lstPara)
                 objCommDB.mstrPATH = gstrAPL_PATH
                 If strSQL <> "" AndAlso objCommDB.pfc共通開始() AndAlso objCommDB.pfcDBOpen() Then
-                    Using cmd As New OracleCommand(strSQL, objCommDB.mcnnMate)
-                        For Each prm As OracleParameter In lstPara
-                            cmd.Parameters.Add(prm)
-                        Next
-                        Dim rdr As OracleDataReader = cmd.ExecuteReader()
-                        Try
-                            dtbOut.Load(rdr)
-                        Finally
-                            rdr.Close()
-                        End Try
-                    End Using
-                End If
-            Catch ex As Exception
-                dtbOut = New DataTable
-                objCommDB.psbログ出力ERR(C_strPGM, strSQL, ex)
-            Finally
-                If objCommDB.mcnnMate IsNot Nothing AndAlso objCommDB.mcnnMate.State = ConnectionState.Open Then
+                    dtbOut = objCommDB.pfcSQL_Read(objCommDB.mcnnMate, C_strPGM, strSQL, lstPara.ToArray())
                     objCommDB.mcnnMate.Close()
                 End If
-                Me.Cursor = Cursors.Default
+            Catch ex As Exception
+                objCommDB.psbログ出力ERR(C_strPGM, strSQL, ex)       'SQL が作れない時
             End Try
+            Me.Cursor = Cursors.Default
+            If dtbOut Is Nothing Then dtbOut = New DataTable            '作れない・読めない時は 0 件
 
             gintRowCo = dtbOut.Rows.Count
             Select Case gintDataTableNo

@@ -40,32 +40,20 @@ Namespace Global.clsBUMON
         '*　戻　り値： True 正常 / False エラー(件数 0)
         '**********************************************************
         Public Function fncBUMON_Select(ByRef intCount As Integer) As Boolean
-            Dim strSQL As String = "SELECT CD, NM FROM BUMON WHERE KAISYA = :KAISYA AND CD BETWEEN :CD_FROM AND :CD_TO ORDER BY CD"
-            Dim lstBUMON As New List(Of udtBUMON)
+            Dim dtbRead As DataTable = mobjcommDB.pfcSQL_Read(mcnnMate, "clsBUMON.fncBUMON_Select",
+                "SELECT CD, NM FROM BUMON WHERE KAISYA = :KAISYA AND CD BETWEEN :CD_FROM AND :CD_TO ORDER BY CD",
+                New OracleParameter("KAISYA", mintKaisya), New OracleParameter("CD_FROM", mintCD_from), New OracleParameter("CD_TO", mintCD_to))
 
             intCount = 0
             ReDim mudtBUMON(0)
-            Try
-                Using cmdOra As New OracleCommand(strSQL, mcnnMate)
-                    cmdOra.Parameters.Add(New OracleParameter("KAISYA", mintKaisya))
-                    cmdOra.Parameters.Add(New OracleParameter("CD_FROM", mintCD_from))
-                    cmdOra.Parameters.Add(New OracleParameter("CD_TO", mintCD_to))
-                    Using drOra As OracleDataReader = cmdOra.ExecuteReader()
-                        Do While drOra.Read()
-                            Dim udtRec As New udtBUMON
-                            udtRec.mintCD = CInt(drOra("CD"))
-                            udtRec.mstrNM = If(drOra.IsDBNull(1), "", CStr(drOra("NM")))
-                            lstBUMON.Add(udtRec)
-                        Loop
-                    End Using
-                End Using
-            Catch ex As Exception
-                If mobjcommDB IsNot Nothing Then mobjcommDB.psbログ出力ERR("clsBUMON.fncBUMON_Select", strSQL, ex)
-                Return False
-            End Try
+            If dtbRead Is Nothing Then Return False
 
-            If lstBUMON.Count > 0 Then mudtBUMON = lstBUMON.ToArray()
-            intCount = lstBUMON.Count
+            intCount = dtbRead.Rows.Count
+            ReDim mudtBUMON(Math.Max(intCount - 1, 0))
+            For i As Integer = 0 To intCount - 1
+                mudtBUMON(i).mintCD = CInt(dtbRead.Rows(i)("CD"))
+                mudtBUMON(i).mstrNM = dtbRead.Rows(i)("NM").ToString()      'NULL は ""
+            Next
             Return True
         End Function
 
@@ -75,26 +63,18 @@ Namespace Global.clsBUMON
         '*　戻　り値： True 正常 / False エラー
         '**********************************************************
         Public Function fncSQL_DataTable_DataGridIndex_Get(ByVal dtbOut As DataTable) As Boolean
-            Dim strSQL As String = "SELECT CD, NM FROM BUMON WHERE KAISYA = :KAISYA ORDER BY CD"
+            dtbOut.Clear()
+            Dim dtbRead As DataTable = mobjcommDB.pfcSQL_Read(mcnnMate, "clsBUMON.fncSQL_DataTable_DataGridIndex_Get",
+                "SELECT CD, NM FROM BUMON WHERE KAISYA = :KAISYA ORDER BY CD", New OracleParameter("KAISYA", mintKaisya))
+            If dtbRead Is Nothing Then Return False
 
-            Try
-                dtbOut.Clear()
-                Using cmdOra As New OracleCommand(strSQL, mcnnMate)
-                    cmdOra.Parameters.Add(New OracleParameter("KAISYA", mintKaisya))
-                    Using drOra As OracleDataReader = cmdOra.ExecuteReader()
-                        Do While drOra.Read()
-                            Dim drwRow As DataRow = dtbOut.NewRow()
-                            drwRow("CD") = drOra("CD")
-                            drwRow("NM") = If(drOra.IsDBNull(1), "", CStr(drOra("NM")))
-                            dtbOut.Rows.Add(drwRow)
-                        Loop
-                    End Using
-                End Using
-                Return True
-            Catch ex As Exception
-                If mobjcommDB IsNot Nothing Then mobjcommDB.psbログ出力ERR("clsBUMON.fncSQL_DataTable_DataGridIndex_Get", strSQL, ex)
-                Return False
-            End Try
+            For Each drwRead As DataRow In dtbRead.Rows
+                Dim drwRow As DataRow = dtbOut.NewRow()
+                drwRow("CD") = drwRead("CD")
+                drwRow("NM") = drwRead("NM").ToString()             'NULL は ""
+                dtbOut.Rows.Add(drwRow)
+            Next
+            Return True
         End Function
 #End Region
 

@@ -62,6 +62,7 @@ Namespace Global.clsCommDB
         Public mcnnMate As New OracleConnection
         Public mintSYSDATE As Integer           'yyyyMMdd
         Public mintSYSDATE_Time As Integer      'HHmmss
+        Public mstrSQL_ERR As String = ""       'pfcSQL_Read の最後のエラー内容(無しは "")
 
         Private Const mstrPGMID As String = "H8110MT"
         Private ReadOnly Shift_JIS As Encoding = Encoding.GetEncoding("Shift_JIS")
@@ -148,21 +149,39 @@ Namespace Global.clsCommDB
         '*　処理概要： DB の時計で mintSYSDATE(yyyyMMdd)・mintSYSDATE_Time(HHmmss) を設定
         '**********************************************************
         Public Sub pfcGetSysdate()
-            Dim strSQL As String = "SELECT TO_CHAR(CURRENT_TIMESTAMP,'YYYYMMDD') AS YMD" &
-                                   "      ,TO_CHAR(CURRENT_TIMESTAMP,'HH24MISS') AS HMS FROM DUAL"
+            Dim dtbRead As DataTable = pfcSQL_Read(mcnnMate, mstrPGMID,
+                "SELECT TO_CHAR(CURRENT_TIMESTAMP,'YYYYMMDD') AS YMD, TO_CHAR(CURRENT_TIMESTAMP,'HH24MISS') AS HMS FROM DUAL")
+            If dtbRead Is Nothing OrElse dtbRead.Rows.Count = 0 Then Exit Sub
+            mintSYSDATE = CInt(dtbRead.Rows(0)("YMD"))
+            mintSYSDATE_Time = CInt(dtbRead.Rows(0)("HMS"))
+        End Sub
+
+        '**********************************************************
+        '*　処理概要： 読込み SQL を :名前 の変数 prmOra(Nothing は渡さない)で実行し、結果を新しい表へ
+        '*　　　　　　 列名は大文字。エラーは strPGM の名でログへ出し、内容を mstrSQL_ERR に残す
+        '*　戻　り値： 結果の表(0 件は行無し) / Nothing エラー
+        '**********************************************************
+        Public Function pfcSQL_Read(ByVal cnnOra As OracleConnection, ByVal strPGM As String, ByVal strSQL As String,
+                                    ByVal ParamArray prmOra() As OracleParameter) As DataTable
+            Dim dtbRead As New DataTable
+
+            mstrSQL_ERR = ""
             Try
-                Using cmdMate As New OracleCommand(strSQL, mcnnMate)
-                    Using drdMate As OracleDataReader = cmdMate.ExecuteReader()
-                        If drdMate.Read() Then
-                            mintSYSDATE = CInt(drdMate("YMD"))
-                            mintSYSDATE_Time = CInt(drdMate("HMS"))
-                        End If
+                Using cmdOra As New OracleCommand(strSQL, cnnOra)
+                    For Each prmW As OracleParameter In prmOra
+                        If prmW IsNot Nothing Then cmdOra.Parameters.Add(prmW)
+                    Next
+                    Using drdOra As OracleDataReader = cmdOra.ExecuteReader()
+                        dtbRead.Load(drdOra)
                     End Using
                 End Using
+                Return dtbRead
             Catch ex As Exception
-                psbログ出力ERR(mstrPGMID, strSQL, ex)
+                mstrSQL_ERR = ex.Message
+                psbログ出力ERR(strPGM, strSQL, ex)
+                Return Nothing
             End Try
-        End Sub
+        End Function
 #End Region
 
 #Region " ログ "

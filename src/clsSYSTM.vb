@@ -32,22 +32,13 @@ Namespace Global.clsSYSTM
         '*　戻　り値： True 見つかった / False 無い、またはエラー
         '**********************************************************
         Public Function fncシステム_get() As Boolean
-            Dim strSQL As String = "SELECT HAJIME, SIME FROM SYSTM WHERE KAISYA = :KAISYA"
+            Dim dtbRead As DataTable = mobjcommDB.pfcSQL_Read(mcnnMate, "clsSYSTM.fncシステム_get",
+                "SELECT HAJIME, SIME FROM SYSTM WHERE KAISYA = :KAISYA", New OracleParameter("KAISYA", mudtSYSTM(0).mintKAISYA))
 
-            Try
-                Using cmdOra As New OracleCommand(strSQL, mcnnMate)
-                    cmdOra.Parameters.Add(New OracleParameter("KAISYA", mudtSYSTM(0).mintKAISYA))
-                    Using drOra As OracleDataReader = cmdOra.ExecuteReader()
-                        If Not drOra.Read() Then Return False
-                        mudtSYSTM(0).mintHAJIME = CInt(drOra("HAJIME"))
-                        mudtSYSTM(0).mintSIME = CInt(drOra("SIME"))
-                    End Using
-                End Using
-                Return True
-            Catch ex As Exception
-                If mobjcommDB IsNot Nothing Then mobjcommDB.psbログ出力ERR("clsSYSTM.fncシステム_get", strSQL, ex)
-                Return False
-            End Try
+            If dtbRead Is Nothing OrElse dtbRead.Rows.Count = 0 Then Return False
+            mudtSYSTM(0).mintHAJIME = CInt(dtbRead.Rows(0)("HAJIME"))
+            mudtSYSTM(0).mintSIME = CInt(dtbRead.Rows(0)("SIME"))
+            Return True
         End Function
 #End Region
 

@@ -48,27 +48,18 @@ Namespace Global.clsTANTO
         '*　戻　り値： True 有り / False 無い、またはエラー
         '**********************************************************
         Public Function fncTANTO_Check() As Boolean
-            Dim strSQL As String = "SELECT NM, PASSWD, LVL FROM TANTO WHERE KAISYA = :KAISYA AND CD = :CD"
+            Dim dtbRead As DataTable = mobjcommDB.pfcSQL_Read(mcnnMate, "clsTANTO.fncTANTO_Check",
+                "SELECT NM, PASSWD, LVL FROM TANTO WHERE KAISYA = :KAISYA AND CD = :CD",
+                New OracleParameter("KAISYA", mintKAISYA), New OracleParameter("CD", mlngCD))
 
             mstrTANTO_Name = ""
             mintPassWord = 0
             mintLevel = 0
-            Try
-                Using cmdOra As New OracleCommand(strSQL, mcnnMate)
-                    cmdOra.Parameters.Add(New OracleParameter("KAISYA", mintKAISYA))
-                    cmdOra.Parameters.Add(New OracleParameter("CD", mlngCD))
-                    Using drOra As OracleDataReader = cmdOra.ExecuteReader()
-                        If Not drOra.Read() Then Return False
-                        mstrTANTO_Name = If(drOra.IsDBNull(0), "", CStr(drOra("NM")))
-                        mintPassWord = CInt(drOra("PASSWD"))
-                        mintLevel = CInt(drOra("LVL"))
-                    End Using
-                End Using
-                Return True
-            Catch ex As Exception
-                If mobjcommDB IsNot Nothing Then mobjcommDB.psbログ出力ERR("clsTANTO.fncTANTO_Check", strSQL, ex)
-                Return False
-            End Try
+            If dtbRead Is Nothing OrElse dtbRead.Rows.Count = 0 Then Return False
+            mstrTANTO_Name = dtbRead.Rows(0)("NM").ToString()              'NULL は ""
+            mintPassWord = CInt(dtbRead.Rows(0)("PASSWD"))
+            mintLevel = CInt(dtbRead.Rows(0)("LVL"))
+            Return True
         End Function
 #End Region
 
@@ -79,32 +70,20 @@ Namespace Global.clsTANTO
         '*　戻　り値： True 正常 / False エラー(件数 0)
         '**********************************************************
         Public Function fncTANTO_Select(ByRef intCount As Integer) As Boolean
-            Dim strSQL As String = "SELECT CD, NM FROM TANTO WHERE KAISYA = :KAISYA AND CD BETWEEN :CD_FROM AND :CD_TO ORDER BY CD"
-            Dim lstTANTO As New List(Of udtTANTO)
+            Dim dtbRead As DataTable = mobjcommDB.pfcSQL_Read(mcnnMate, "clsTANTO.fncTANTO_Select",
+                "SELECT CD, NM FROM TANTO WHERE KAISYA = :KAISYA AND CD BETWEEN :CD_FROM AND :CD_TO ORDER BY CD",
+                New OracleParameter("KAISYA", mintKAISYA), New OracleParameter("CD_FROM", mlngCD_from), New OracleParameter("CD_TO", mlngCD_to))
 
             intCount = 0
             ReDim mudtTANTO(0)
-            Try
-                Using cmdOra As New OracleCommand(strSQL, mcnnMate)
-                    cmdOra.Parameters.Add(New OracleParameter("KAISYA", mintKAISYA))
-                    cmdOra.Parameters.Add(New OracleParameter("CD_FROM", mlngCD_from))
-                    cmdOra.Parameters.Add(New OracleParameter("CD_TO", mlngCD_to))
-                    Using drOra As OracleDataReader = cmdOra.ExecuteReader()
-                        Do While drOra.Read()
-                            Dim udtRec As New udtTANTO
-                            udtRec.mlngCD = CLng(drOra("CD"))
-                            udtRec.mstrNM = If(drOra.IsDBNull(1), "", CStr(drOra("NM")))
-                            lstTANTO.Add(udtRec)
-                        Loop
-                    End Using
-                End Using
-            Catch ex As Exception
-                If mobjcommDB IsNot Nothing Then mobjcommDB.psbログ出力ERR("clsTANTO.fncTANTO_Select", strSQL, ex)
-                Return False
-            End Try
+            If dtbRead Is Nothing Then Return False
 
-            If lstTANTO.Count > 0 Then mudtTANTO = lstTANTO.ToArray()
-            intCount = lstTANTO.Count
+            intCount = dtbRead.Rows.Count
+            ReDim mudtTANTO(Math.Max(intCount - 1, 0))
+            For i As Integer = 0 To intCount - 1
+                mudtTANTO(i).mlngCD = CLng(dtbRead.Rows(i)("CD"))
+                mudtTANTO(i).mstrNM = dtbRead.Rows(i)("NM").ToString()      'NULL は ""
+            Next
             Return True
         End Function
 
@@ -114,26 +93,18 @@ Namespace Global.clsTANTO
         '*　戻　り値： True 正常 / False エラー
         '**********************************************************
         Public Function fncSQL_DataTable_DataGridIndex_Get(ByVal dtbOut As DataTable) As Boolean
-            Dim strSQL As String = "SELECT CD, NM FROM TANTO WHERE KAISYA = :KAISYA ORDER BY CD"
+            dtbOut.Clear()
+            Dim dtbRead As DataTable = mobjcommDB.pfcSQL_Read(mcnnMate, "clsTANTO.fncSQL_DataTable_DataGridIndex_Get",
+                "SELECT CD, NM FROM TANTO WHERE KAISYA = :KAISYA ORDER BY CD", New OracleParameter("KAISYA", mintKAISYA))
+            If dtbRead Is Nothing Then Return False
 
-            Try
-                dtbOut.Clear()
-                Using cmdOra As New OracleCommand(strSQL, mcnnMate)
-                    cmdOra.Parameters.Add(New OracleParameter("KAISYA", mintKAISYA))
-                    Using drOra As OracleDataReader = cmdOra.ExecuteReader()
-                        Do While drOra.Read()
-                            Dim drwRow As DataRow = dtbOut.NewRow()
-                            drwRow("CD") = drOra("CD")
-                            drwRow("NM") = If(drOra.IsDBNull(1), "", CStr(drOra("NM")))
-                            dtbOut.Rows.Add(drwRow)
-                        Loop
-                    End Using
-                End Using
-                Return True
-            Catch ex As Exception
-                If mobjcommDB IsNot Nothing Then mobjcommDB.psbログ出力ERR("clsTANTO.fncSQL_DataTable_DataGridIndex_Get", strSQL, ex)
-                Return False
-            End Try
+            For Each drwRead As DataRow In dtbRead.Rows
+                Dim drwRow As DataRow = dtbOut.NewRow()
+                drwRow("CD") = drwRead("CD")
+                drwRow("NM") = drwRead("NM").ToString()             'NULL は ""
+                dtbOut.Rows.Add(drwRow)
+            Next
+            Return True
         End Function
 #End Region
 

@@ -49,22 +49,12 @@ Namespace Global.clsTENPO
         End Function
 
         Private Function fnc名称_get(ByVal intKAISYA As Integer, ByVal intCD As Integer, ByRef strNM As String, ByVal strPGM As String) As Boolean
-            Dim strSQL As String = "SELECT NM FROM TENPO WHERE KAISYA = :KAISYA AND CD = :CD"
+            Dim dtbRead As DataTable = mobjcommDB.pfcSQL_Read(mcnnMate, strPGM, "SELECT NM FROM TENPO WHERE KAISYA = :KAISYA AND CD = :CD",
+                New OracleParameter("KAISYA", intKAISYA), New OracleParameter("CD", intCD))
 
-            Try
-                Using cmdOra As New OracleCommand(strSQL, mcnnMate)
-                    cmdOra.Parameters.Add(New OracleParameter("KAISYA", intKAISYA))
-                    cmdOra.Parameters.Add(New OracleParameter("CD", intCD))
-                    Using drOra As OracleDataReader = cmdOra.ExecuteReader()
-                        If Not drOra.Read() Then Return False
-                        strNM = If(drOra.IsDBNull(0), "", CStr(drOra("NM")))
-                    End Using
-                End Using
-                Return True
-            Catch ex As Exception
-                If mobjcommDB IsNot Nothing Then mobjcommDB.psbログ出力ERR(strPGM, strSQL, ex)
-                Return False
-            End Try
+            If dtbRead Is Nothing OrElse dtbRead.Rows.Count = 0 Then Return False
+            strNM = dtbRead.Rows(0)("NM").ToString()                       'NULL は ""
+            Return True
         End Function
 #End Region
 

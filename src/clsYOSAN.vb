@@ -62,26 +62,16 @@ Namespace Global.clsYOSAN
         '*　戻　り値： True 読込OK(0 件含む) / False DBエラー
         '**********************************************************
         Public Function Fnc予算取得_SN(ByVal dtbTable As DataTable) As Boolean
-            Dim strSQL As String = "SELECT CD, YMD, URIAGE, SIIRE, ARARI, ZAIKO, URIAGE1 AS BAIHEN" &
+            Dim dtbRead As DataTable = mobjcommDB.pfcSQL_Read(mcnnMate, "clsYOSAN.Fnc予算取得_SN",
+                "SELECT CD, YMD, URIAGE, SIIRE, ARARI, ZAIKO, URIAGE1 AS BAIHEN" &
                 " FROM YOSAN" &
                 " WHERE KAISYA = :KAISYA AND TENPO = :TENPO AND KUBN = :KUBN" &
                 " AND YMD BETWEEN :DATE_F AND :DATE_T" &
-                " ORDER BY CD, YMD"
-            Try
-                Using cmd As New OracleCommand(strSQL, mcnnMate)
-                    subParam_Set(cmd, mintDate_F, mintDate_T)
-                    Dim rdr As OracleDataReader = cmd.ExecuteReader()
-                    Try
-                        dtbTable.Load(rdr)
-                    Finally
-                        rdr.Close()
-                    End Try
-                End Using
-                Return True
-            Catch ex As Exception
-                mobjcommDB.psbログ出力ERR("clsYOSAN.Fnc予算取得_SN", strSQL, ex)
-                Return False
-            End Try
+                " ORDER BY CD, YMD", FncParam(mintDate_F, mintDate_T))
+
+            If dtbRead Is Nothing Then Return False
+            dtbTable.Merge(dtbRead)
+            Return True
         End Function
 
         '**********************************************************
@@ -96,16 +86,10 @@ Namespace Global.clsYOSAN
                 " AND YMD BETWEEN :DATE_F AND :DATE_T"
             If lngCD <> 0 Then strSQL &= " AND CD = :CD"
             fnc期間_Get(intF, intT)
-            Try
-                Using cmd As New OracleCommand(strSQL, mcnnMate)
-                    subParam_Set(cmd, intF, intT)
-                    If lngCD <> 0 Then cmd.Parameters.Add(New OracleParameter("CD", CInt(lngCD)))
-                    Return CLng(cmd.ExecuteScalar()) > 0
-                End Using
-            Catch ex As Exception
-                mobjcommDB.psbログ出力ERR("clsYOSAN.fncYOSAN_Check", strSQL, ex)
-                Return False
-            End Try
+            Dim dtbRead As DataTable = mobjcommDB.pfcSQL_Read(mcnnMate, "clsYOSAN.fncYOSAN_Check", strSQL,
+                FncParam(intF, intT, If(lngCD <> 0, New OracleParameter("CD", CInt(lngCD)), Nothing)))
+
+            Return dtbRead IsNot Nothing AndAlso CLng(dtbRead.Rows(0)(0)) > 0
         End Function
 
         '**********************************************************
@@ -114,40 +98,30 @@ Namespace Global.clsYOSAN
         '**********************************************************
         Public Function fnc予算_get(ByVal intIdx As Integer) As Boolean
             Dim intF As Integer, intT As Integer
-            Dim strSQL As String = "SELECT COALESCE(SUM(URIAGE),0) AS URIAGE, COALESCE(SUM(SIIRE),0) AS SIIRE," &
-                " COALESCE(SUM(ARARI),0) AS ARARI, COALESCE(SUM(ZAIKO),0) AS ZAIKO, COALESCE(SUM(URIAGE1),0) AS URIAGE1" &
-                " FROM YOSAN" &
-                " WHERE KAISYA = :KAISYA AND TENPO = :TENPO AND KUBN = :KUBN AND CD = :CD" &
-                " AND YMD BETWEEN :DATE_F AND :DATE_T"
             Dim udtW As New udtYOSAN
 
             If mudtYOSAN Is Nothing Then ReDim mudtYOSAN(intIdx)
             If intIdx > UBound(mudtYOSAN) Then ReDim Preserve mudtYOSAN(intIdx)
 
             udtW.mintYMD = fnc期間_Get(intF, intT)
-            Try
-                Using cmd As New OracleCommand(strSQL, mcnnMate)
-                    subParam_Set(cmd, intF, intT)
-                    cmd.Parameters.Add(New OracleParameter("CD", CInt(mlngCD)))
-                    Dim rdr As OracleDataReader = cmd.ExecuteReader()
-                    Try
-                        If rdr.Read() Then
-                            udtW.mdecURIAGE = Convert.ToDecimal(rdr("URIAGE"))
-                            udtW.mdecSIIRE = Convert.ToDecimal(rdr("SIIRE"))
-                            udtW.mdecARARI = Convert.ToDecimal(rdr("ARARI"))
-                            udtW.mdecZAIKO = Convert.ToDecimal(rdr("ZAIKO"))
-                            udtW.mdecURIAGE1 = Convert.ToDecimal(rdr("URIAGE1"))
-                        End If
-                    Finally
-                        rdr.Close()
-                    End Try
-                End Using
-            Catch ex As Exception
-                mobjcommDB.psbログ出力ERR("clsYOSAN.fnc予算_get", strSQL, ex)
+            Dim dtbRead As DataTable = mobjcommDB.pfcSQL_Read(mcnnMate, "clsYOSAN.fnc予算_get",
+                "SELECT COALESCE(SUM(URIAGE),0) AS URIAGE, COALESCE(SUM(SIIRE),0) AS SIIRE," &
+                " COALESCE(SUM(ARARI),0) AS ARARI, COALESCE(SUM(ZAIKO),0) AS ZAIKO, COALESCE(SUM(URIAGE1),0) AS URIAGE1" &
+                " FROM YOSAN" &
+                " WHERE KAISYA = :KAISYA AND TENPO = :TENPO AND KUBN = :KUBN AND CD = :CD" &
+                " AND YMD BETWEEN :DATE_F AND :DATE_T", FncParam(intF, intT, New OracleParameter("CD", CInt(mlngCD))))
+            If dtbRead Is Nothing Then
                 mudtYOSAN(intIdx) = udtW
                 Return False
-            End Try
+            End If
 
+            With dtbRead.Rows(0)                        '集計なので必ず 1 行
+                udtW.mdecURIAGE = Convert.ToDecimal(.Item("URIAGE"))
+                udtW.mdecSIIRE = Convert.ToDecimal(.Item("SIIRE"))
+                udtW.mdecARARI = Convert.ToDecimal(.Item("ARARI"))
+                udtW.mdecZAIKO = Convert.ToDecimal(.Item("ZAIKO"))
+                udtW.mdecURIAGE1 = Convert.ToDecimal(.Item("URIAGE1"))
+            End With
             ' 粗利率は画面と同じく 売上・粗利とも正の時のみ、上限 999
             If udtW.mdecURIAGE > 0 And udtW.mdecARARI > 0 Then
                 udtW.mdecARITU = Math.Min(Math.Round(udtW.mdecARARI / udtW.mdecURIAGE * 100, 2), 999D)
@@ -218,14 +192,14 @@ Namespace Global.clsYOSAN
 #End Region
 
 #Region " 共通 "
-        ' 会社・店舗・区分と期間の変数を設定
-        Private Sub subParam_Set(ByVal cmd As OracleCommand, ByVal intF As Integer, ByVal intT As Integer)
-            cmd.Parameters.Add(New OracleParameter("KAISYA", mintKAISYA))
-            cmd.Parameters.Add(New OracleParameter("TENPO", mintTENPO))
-            cmd.Parameters.Add(New OracleParameter("KUBN", mintKUBN))
-            cmd.Parameters.Add(New OracleParameter("DATE_F", intF))
-            cmd.Parameters.Add(New OracleParameter("DATE_T", intT))
-        End Sub
+        ' 会社・店舗・区分と期間の変数(prmAdd はその後ろ)
+        Private Function FncParam(ByVal intF As Integer, ByVal intT As Integer, ByVal ParamArray prmAdd() As OracleParameter) As OracleParameter()
+            Dim lstPrm As New List(Of OracleParameter) From {
+                New OracleParameter("KAISYA", mintKAISYA), New OracleParameter("TENPO", mintTENPO), New OracleParameter("KUBN", mintKUBN),
+                New OracleParameter("DATE_F", intF), New OracleParameter("DATE_T", intT)}
+            lstPrm.AddRange(prmAdd)
+            Return lstPrm.ToArray()
+        End Function
 
         '**********************************************************
         '*　処理概要： 予算月の期間。mintDate_F ～ mintDate_T が設定済みで mintYYYYMM を含む

@@ -186,7 +186,7 @@ Namespace Global.frmMASTER_GET
         '**********************************************************
         Private Function subList_Get() As Boolean
             Dim strTable As String
-            Dim strSQL As String = ""
+            Dim strSQL As String
 
             dgvList.Rows.Clear()
             Select Case mintInMaster
@@ -199,27 +199,18 @@ Namespace Global.frmMASTER_GET
             If mblnInCond1_Flag Then strSQL &= " AND CD BETWEEN :COND1_FROM AND :COND1_TO"
             If mblnInCond2_Flag Then strSQL &= " AND CD BETWEEN :COND2_FROM AND :COND2_TO"
             strSQL &= " ORDER BY CD"
-            Try
-                Using cmdOra As New OracleCommand(strSQL, mcnnMate)
-                    cmdOra.Parameters.Add(New OracleParameter("KAISYA", mintInKaisya))
-                    If mblnInCond1_Flag Then
-                        cmdOra.Parameters.Add(New OracleParameter("COND1_FROM", FncCond_Value(txtCond1_From, mlngInCond1_From)))
-                        cmdOra.Parameters.Add(New OracleParameter("COND1_TO", FncCond_Value(txtCond1_To, mlngInCond1_To)))
-                    End If
-                    If mblnInCond2_Flag Then
-                        cmdOra.Parameters.Add(New OracleParameter("COND2_FROM", FncCond_Value(txtCond2_From, mlngInCond2_From)))
-                        cmdOra.Parameters.Add(New OracleParameter("COND2_TO", FncCond_Value(txtCond2_To, mlngInCond2_To)))
-                    End If
-                    Using drOra As OracleDataReader = cmdOra.ExecuteReader()
-                        Do While drOra.Read()
-                            dgvList.Rows.Add(CLng(drOra("CD")), If(drOra.IsDBNull(1), "", CStr(drOra("NM"))))
-                        Loop
-                    End Using
-                End Using
-            Catch ex As Exception
-                If mobjCmn IsNot Nothing Then mobjCmn.psbログ出力ERR("frmMASTER_GET.subList_Get", strSQL, ex)
-                Return False
-            End Try
+            '条件の立っていない変数は Nothing(渡さない)
+            Dim dtbRead As DataTable = mobjCmn.pfcSQL_Read(mcnnMate, "frmMASTER_GET.subList_Get", strSQL,
+                New OracleParameter("KAISYA", mintInKaisya),
+                If(mblnInCond1_Flag, New OracleParameter("COND1_FROM", FncCond_Value(txtCond1_From, mlngInCond1_From)), Nothing),
+                If(mblnInCond1_Flag, New OracleParameter("COND1_TO", FncCond_Value(txtCond1_To, mlngInCond1_To)), Nothing),
+                If(mblnInCond2_Flag, New OracleParameter("COND2_FROM", FncCond_Value(txtCond2_From, mlngInCond2_From)), Nothing),
+                If(mblnInCond2_Flag, New OracleParameter("COND2_TO", FncCond_Value(txtCond2_To, mlngInCond2_To)), Nothing))
+            If dtbRead Is Nothing Then Return False
+
+            For Each drwRead As DataRow In dtbRead.Rows
+                dgvList.Rows.Add(CLng(drwRead("CD")), drwRead("NM").ToString())       'NULL の名称は ""
+            Next
 
             If dgvList.Rows.Count > 0 Then dgvList.CurrentCell = dgvList.Rows(0).Cells(0)
             Return True

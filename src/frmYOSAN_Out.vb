@@ -154,53 +154,38 @@ Namespace Global.frmYOSAN_Out
             objCommDB.mstrPATH = If(String.IsNullOrEmpty(gstrAPL_PATH), Application.StartupPath, gstrAPL_PATH)
             mdtb一覧.Rows.Clear()
             dgvYOSAN.Rows.Clear()
-            Try
-                If objCommDB.pfc共通開始() = False OrElse objCommDB.pfcDBOpen() = False Then
-                    lblMSG.Text = "データベースに接続できませんでした。"
-                    Return False
-                End If
-                Using cmd As New OracleCommand(strSQL, objCommDB.mcnnMate)
-                    cmd.Parameters.Add(New OracleParameter("KAISYA", mintInKaisya))
-                    If mblnInCond1_Flag Then
-                        cmd.Parameters.Add(New OracleParameter("TENPO_F", CInt(mlngInCond1_From)))
-                        cmd.Parameters.Add(New OracleParameter("TENPO_T", CInt(mlngInCond1_To)))
-                    End If
-                    If mblnInCond2_Flag Then
-                        cmd.Parameters.Add(New OracleParameter("KUBN_F", CInt(mlngInCond2_From)))
-                        cmd.Parameters.Add(New OracleParameter("KUBN_T", CInt(mlngInCond2_To)))
-                    End If
-                    If fncCond3有() Then
-                        cmd.Parameters.Add(New OracleParameter("YMD_F", CInt(mlngInCond3_From)))
-                        cmd.Parameters.Add(New OracleParameter("YMD_T", CInt(If(mlngInCond3_To = 0, 99999999, mlngInCond3_To))))
-                    End If
-                    Dim rdr As OracleDataReader = cmd.ExecuteReader()
-                    Try
-                        While rdr.Read()
-                            Dim objRow(mstr列.Length - 1) As Object
-                            For i As Integer = 0 To mstr列.Length - 1
-                                If i >= 4 Then
-                                    objRow(i) = If(rdr.IsDBNull(rdr.GetOrdinal(mstr列(i))), 0D, Convert.ToDecimal(rdr(mstr列(i))))
-                                Else
-                                    objRow(i) = Convert.ToInt32(rdr(mstr列(i)))
-                                End If
-                            Next
-                            mdtb一覧.Rows.Add(objRow)
-                            dgvYOSAN.Rows.Add(objRow)
-                        End While
-                    Finally
-                        rdr.Close()
-                    End Try
-                End Using
-                Return True
-            Catch ex As Exception
-                objCommDB.psbログ出力ERR("frmYOSAN_Out.fnc一覧取得", strSQL, ex)
-                lblMSG.Text = "予算を読み込めませんでした。" & ex.Message
+            If objCommDB.pfc共通開始() = False OrElse objCommDB.pfcDBOpen() = False Then
+                lblMSG.Text = "データベースに接続できませんでした。"
                 Return False
-            Finally
-                If objCommDB.mcnnMate IsNot Nothing AndAlso objCommDB.mcnnMate.State = ConnectionState.Open Then
-                    objCommDB.mcnnMate.Close()
-                End If
-            End Try
+            End If
+            '条件の無い変数は Nothing(渡さない)
+            Dim dtbRead As DataTable = objCommDB.pfcSQL_Read(objCommDB.mcnnMate, "frmYOSAN_Out.fnc一覧取得", strSQL,
+                New OracleParameter("KAISYA", mintInKaisya),
+                If(mblnInCond1_Flag, New OracleParameter("TENPO_F", CInt(mlngInCond1_From)), Nothing),
+                If(mblnInCond1_Flag, New OracleParameter("TENPO_T", CInt(mlngInCond1_To)), Nothing),
+                If(mblnInCond2_Flag, New OracleParameter("KUBN_F", CInt(mlngInCond2_From)), Nothing),
+                If(mblnInCond2_Flag, New OracleParameter("KUBN_T", CInt(mlngInCond2_To)), Nothing),
+                If(fncCond3有(), New OracleParameter("YMD_F", CInt(mlngInCond3_From)), Nothing),
+                If(fncCond3有(), New OracleParameter("YMD_T", CInt(If(mlngInCond3_To = 0, 99999999, mlngInCond3_To))), Nothing))
+            objCommDB.mcnnMate.Close()
+            If dtbRead Is Nothing Then
+                lblMSG.Text = "予算を読み込めませんでした。" & objCommDB.mstrSQL_ERR
+                Return False
+            End If
+
+            For Each drwRead As DataRow In dtbRead.Rows
+                Dim objRow(mstr列.Length - 1) As Object
+                For i As Integer = 0 To mstr列.Length - 1
+                    If i >= 4 Then
+                        objRow(i) = If(IsDBNull(drwRead(mstr列(i))), 0D, Convert.ToDecimal(drwRead(mstr列(i))))
+                    Else
+                        objRow(i) = Convert.ToInt32(drwRead(mstr列(i)))
+                    End If
+                Next
+                mdtb一覧.Rows.Add(objRow)
+                dgvYOSAN.Rows.Add(objRow)
+            Next
+            Return True
         End Function
 #End Region
 
