@@ -1,0 +1,81 @@
+''' <summary>仕事10: 予算一覧(frmYOSAN_Out): 呼出側の範囲内の予算を一覧し、出力モードでは CSV(Shift_JIS) に書く</summary>
+Public Class Job10_SearchOutputTests
+
+    ''' <summary>会社 960 の予算(範囲の内と外)と、別会社 961 の予算</summary>
+    Private Shared Sub SeedBudgets()
+        Seed(960)
+        Exec("DELETE FROM YOSAN WHERE KAISYA = 961")
+        Exec("INSERT INTO YOSAN (KAISYA, TENPO, KUBN, CD, YMD, URIAGE, ZAIKO) VALUES" &
+             " (960, 1, 1, 10, 20240501, 1000, 0), (960, 1, 1, 10, 20240502, 500, 0), (960, 1, 1, 10, 20240531, 0, 700)," &
+             " (960, 1, 1, 10, 20240601, 800, 0), (960, 2, 1, 10, 20240501, 300, 0), (960, 1, 2, 100, 20240501, 200, 0)," &
+             " (961, 1, 1, 10, 20240501, 999, 0)")
+    End Sub
+
+    Private Shared Function Rows(f As Form) As String()
+        Return Ctl(Of DataGridView)(f, "dgvYOSAN").Rows.Cast(Of DataGridViewRow)().
+            Select(Function(r) String.Join(",", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value)))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Output_F9_WritesCompanyBudgetsToShiftJisCsv()
+        SeedBudgets()
+        Dim strRows() As String = Nothing, strMsg As String = ""
+        Run(Sub()
+                Dim frm = StartMain()
+                Dim frmOUT As Form = Nothing
+                OnDialog("mFrmYOSAN_OUT", Sub(f)
+                                              frmOUT = f
+                                              strRows = Rows(f)
+                                              strMsg = Ctl(Of Label)(f, "lblMSG").Text
+                                              Ctl(Of Button)(f, "btnCancel").PerformClick()
+                                          End Sub)
+                ' 出荷の画面定義では F9 は無効: キーを有効にして押す
+                Ctl(Of cntFkeyPanel.cntFkeyPanel)(frm, "CntFP").mcntFPintF_FUNC(9) = True
+                FKey(frm, 9)
+                ' 閉じたダイアログは呼出側が破棄しない(Mono ではファイナライザーでの破棄が落ちる)
+                frmOUT.Dispose()
+                Assert.Empty(Messages)
+            End Sub)
+        Dim strAll = {"1,1,202405,10,1500,0,0,700,0", "1,1,202406,10,800,0,0,0,0", "1,2,202405,100,200,0,0,0,0", "2,1,202405,10,300,0,0,0,0"}
+        Assert.Equal(strAll, strRows)
+        Assert.StartsWith("CSV 出力しました(4 件): ", strMsg)
+        Dim strFile = strMsg.Substring(strMsg.IndexOf(": ") + 2)
+        Assert.Equal(IO.Path.GetFullPath(IO.Path.Combine(Dir, "CSV")), IO.Path.GetDirectoryName(strFile))
+        Dim strCsv = IO.File.ReadAllText(strFile, Text.Encoding.GetEncoding("Shift_JIS"))
+        IO.File.Delete(strFile)
+        Assert.Equal("店舗,区分,年月,コード,売上,仕入,粗利,在庫,売変" & vbCrLf & String.Join(vbCrLf, strAll) & vbCrLf, strCsv)
+    End Sub
+
+    ''' <summary>呼出側が店舗・区分・日付の範囲を決めて検索: 範囲外(別店舗・別区分・別月・別会社)は出ず、行を選べる。該当なしは知らせる</summary>
+    <Fact>
+    Public Sub Search_CallerRanges_ListOnlyInside_SelectOrNone()
+        SeedBudgets()
+        Run(Sub()
+                For Each intYMD In {20240501, 20230501}
+                    Dim frmOUT As New frmYOSAN_Out.mFrmYOSAN_OUT With {
+                        .mintInMaster = 15, .mintInKaisya = 960, .mbln選択 = True,
+                        .mblnInCond1_Flag = True, .mstrInCond1_Name = "店舗:", .mlngInCond1_From = 1, .mlngInCond1_To = 1,
+                        .mblnInCond2_Flag = True, .mstrInCond2_Name = "区分:", .mlngInCond2_From = 1, .mlngInCond2_To = 1,
+                        .mlngInCond3_From = intYMD, .mlngInCond3_To = intYMD + 30}
+                    Dim strRows() As String = Nothing, strMsg As String = ""
+                    OnDialog("mFrmYOSAN_OUT", Sub(f)
+                                                  strRows = Rows(f)
+                                                  strMsg = Ctl(Of Label)(f, "lblMSG").Text
+                                                  Ctl(Of Button)(f, If(strRows.Length > 0, "btnOK", "btnCancel")).PerformClick()
+                                              End Sub)
+                    Dim res = frmOUT.ShowDialog()
+                    frmOUT.Dispose()
+                    If intYMD = 20240501 Then
+                        Assert.Equal({"1,1,202405,10,1500,0,0,700,0"}, strRows)
+                        Assert.Equal(DialogResult.OK, res)
+                        Assert.True(frmOUT.mblnOutFlag)
+                    Else
+                        Assert.Empty(strRows)
+                        Assert.Equal("該当する予算はありません。", strMsg)
+                        Assert.False(frmOUT.mblnOutFlag)
+                    End If
+                Next
+            End Sub)
+    End Sub
+
+End Class
