@@ -35,9 +35,8 @@ Namespace Global.NnsTextBox
         '最後の終了時チェックでエラーだったか(全ボックス共通)
         Public Shared NnsErrValueSh As Boolean
 
-        Private Shared msencSJIS As Encoding
+        Private Shared msencSJIS As Encoding = Encoding.GetEncoding("Shift_JIS")
         Private mblnChk済 As Boolean        '今回のフォーカス喪失でチェック済み
-        Private mblnSel待ち As Boolean      'マウスクリック後に全選択する
 #End Region
 
 #Region " プロパティ "
@@ -63,21 +62,8 @@ Namespace Global.NnsTextBox
         '*　処理概要： Shift_JIS でのバイト数
         '**********************************************************
         Public Shared Function FncByte数(ByVal strVal As String) As Integer
-            Dim intCnt As Integer
             If String.IsNullOrEmpty(strVal) Then Return 0
-            If msencSJIS Is Nothing Then
-                Try
-                    msencSJIS = Encoding.GetEncoding("Shift_JIS")
-                Catch ex As Exception
-                    msencSJIS = Nothing
-                End Try
-            End If
-            If msencSJIS IsNot Nothing Then Return msencSJIS.GetByteCount(strVal)
-            'エンコーディングが無い時は ASCII・半角カナを1、他を2とする
-            For Each chrW As Char In strVal
-                intCnt += If(AscW(chrW) < &H80 OrElse (AscW(chrW) >= &HFF61 AndAlso AscW(chrW) <= &HFF9F), 1, 2)
-            Next
-            Return intCnt
+            Return msencSJIS.GetByteCount(strVal)
         End Function
 
         '指定バイト数に収まるよう切り詰める
@@ -141,18 +127,8 @@ Namespace Global.NnsTextBox
         End Sub
 
         Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
-            If NnsSelAll Then
-                Me.SelectAll()
-                mblnSel待ち = (Control.MouseButtons <> MouseButtons.None)
-            End If
+            If NnsSelAll Then Me.SelectAll()
             MyBase.OnGotFocus(e)
-        End Sub
-
-        Protected Overrides Sub OnMouseUp(ByVal mevent As MouseEventArgs)
-            'クリックでフォーカスを得た時はクリック後に全選択し直す
-            If mblnSel待ち AndAlso Me.SelectionLength = 0 Then Me.SelectAll()
-            mblnSel待ち = False
-            MyBase.OnMouseUp(mevent)
         End Sub
 
         'チェックしてからフォームの Leave/LostFocus を動かす(先に来た方でチェック)
