@@ -21,6 +21,15 @@ Public Class Job01_StartTests
                 frm.Close()
             End Sub)
         Assert.True(IO.File.Exists(strLayout))
+
+        ' 書かれた画面定義は次の起動で読まれる
+        Dim sjis = Text.Encoding.GetEncoding("Shift_JIS")
+        IO.File.WriteAllText(strLayout, IO.File.ReadAllText(strLayout, sjis).Replace("      店舗*:", "      店番*:"), sjis)
+        Try
+            Run(Sub() Assert.Equal("店番*:", Ctl(Of Label)(StartMain(), "lblTENPO").Text))
+        Finally
+            IO.File.Delete(strLayout)
+        End Try
     End Sub
 
     <Fact>
