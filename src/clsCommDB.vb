@@ -182,6 +182,24 @@ Namespace Global.clsCommDB
                 Return Nothing
             End Try
         End Function
+
+        '**********************************************************
+        '*　処理概要： マスター strTable の会社 intKaisya のコードと名称を dtbOut(CD, NM 列は呼出し側)へ
+        '*　　　　　　 前の行は消す。名称の NULL は ""
+        '*　戻　り値： True 正常 / False エラー
+        '**********************************************************
+        Public Function pfcCD_NM_Get(ByVal cnnOra As OracleConnection, ByVal strPGM As String, ByVal strTable As String,
+                                     ByVal intKaisya As Integer, ByVal dtbOut As DataTable) As Boolean
+            dtbOut.Clear()
+            Dim dtbRead As DataTable = pfcSQL_Read(cnnOra, strPGM,
+                "SELECT CD, NM FROM " & strTable & " WHERE KAISYA = :KAISYA ORDER BY CD", New OracleParameter("KAISYA", intKaisya))
+            If dtbRead Is Nothing Then Return False
+
+            For Each drwRead As DataRow In dtbRead.Rows
+                dtbOut.Rows.Add(drwRead("CD"), drwRead("NM").ToString())
+            Next
+            Return True
+        End Function
 #End Region
 
 #Region " ログ "

@@ -63,18 +63,7 @@ Namespace Global.clsSIIRE
         '*　戻　り値： True 正常 / False エラー
         '**********************************************************
         Public Function fncSQL_DataTable_DataGridIndex_Get(ByVal dtbOut As DataTable) As Boolean
-            dtbOut.Clear()
-            Dim dtbRead As DataTable = mobjcommDB.pfcSQL_Read(mcnnMate, "clsSIIRE.fncSQL_DataTable_DataGridIndex_Get",
-                "SELECT CD, NM FROM SIIRE WHERE KAISYA = :KAISYA ORDER BY CD", New OracleParameter("KAISYA", mintKAISYA))
-            If dtbRead Is Nothing Then Return False
-
-            For Each drwRead As DataRow In dtbRead.Rows
-                Dim drwRow As DataRow = dtbOut.NewRow()
-                drwRow("CD") = drwRead("CD")
-                drwRow("NM") = drwRead("NM").ToString()             'NULL は ""
-                dtbOut.Rows.Add(drwRow)
-            Next
-            Return True
+            Return mobjcommDB.pfcCD_NM_Get(mcnnMate, "clsSIIRE.fncSQL_DataTable_DataGridIndex_Get", "SIIRE", mintKAISYA, dtbOut)
         End Function
 #End Region
 

@@ -93,18 +93,7 @@ Namespace Global.clsTANTO
         '*　戻　り値： True 正常 / False エラー
         '**********************************************************
         Public Function fncSQL_DataTable_DataGridIndex_Get(ByVal dtbOut As DataTable) As Boolean
-            dtbOut.Clear()
-            Dim dtbRead As DataTable = mobjcommDB.pfcSQL_Read(mcnnMate, "clsTANTO.fncSQL_DataTable_DataGridIndex_Get",
-                "SELECT CD, NM FROM TANTO WHERE KAISYA = :KAISYA ORDER BY CD", New OracleParameter("KAISYA", mintKAISYA))
-            If dtbRead Is Nothing Then Return False
-
-            For Each drwRead As DataRow In dtbRead.Rows
-                Dim drwRow As DataRow = dtbOut.NewRow()
-                drwRow("CD") = drwRead("CD")
-                drwRow("NM") = drwRead("NM").ToString()             'NULL は ""
-                dtbOut.Rows.Add(drwRow)
-            Next
-            Return True
+            Return mobjcommDB.pfcCD_NM_Get(mcnnMate, "clsTANTO.fncSQL_DataTable_DataGridIndex_Get", "TANTO", mintKAISYA, dtbOut)
         End Function
 #End Region
 
