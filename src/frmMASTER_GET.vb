@@ -56,7 +56,6 @@ Namespace Global.frmMASTER_GET
             MaximizeBox = False
             MinimizeBox = False
             ShowInTaskbar = False
-            KeyPreview = True
             StartPosition = FormStartPosition.CenterParent
             Size = New Size(440, 460)
 
@@ -249,11 +248,6 @@ Namespace Global.frmMASTER_GET
 
         'Enter: 条件欄なら一覧を絞り直し、一覧なら選択 / Esc: 取消し
         Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
-            If FncKey処理(keyData) Then Return True
-            Return MyBase.ProcessCmdKey(msg, keyData)
-        End Function
-
-        Private Function FncKey処理(ByVal keyData As Keys) As Boolean
             Select Case keyData
                 Case Keys.Enter
                     If TypeOf ActiveControl Is TextBox Then
@@ -269,15 +263,8 @@ Namespace Global.frmMASTER_GET
                     sub取消()
                     Return True
             End Select
-            Return False
+            Return MyBase.ProcessCmdKey(msg, keyData)
         End Function
-
-        Private Sub mfrmMASTER_GET_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown, dgvList.KeyDown
-            If FncKey処理(e.KeyData) Then
-                e.Handled = True
-                e.SuppressKeyPress = True
-            End If
-        End Sub
 
         Private Sub dgvList_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvList.CellDoubleClick
             If e.RowIndex >= 0 Then
