@@ -157,7 +157,7 @@ Namespace Global.clsYOSAN
         Private Const C_strUPD_HMS As String = "CAST(TO_CHAR(CURRENT_TIMESTAMP,'HH24MISS') AS INTEGER)"
 
         '**********************************************************
-        '*　処理概要： 更新 SQL を mtrnOracle の中で実行(値は mlngCD, mudtYOSAN(0))
+        '*　処理概要： 更新 SQL(INSERT・UPDATE とも全変数を使う)を mtrnOracle の中で実行(値は mlngCD, mudtYOSAN(0))
         '*　戻　り値： True 正常 / False エラー(ログ出力、ロールバック済み)
         '**********************************************************
         Public Function FncSQL_write_Exec_No(ByVal strSQL As String) As Boolean
@@ -171,10 +171,7 @@ Namespace Global.clsYOSAN
                             {"ZAIKO", .mdecZAIKO}, {"URIAGE1", .mdecURIAGE1}, {"ARITU", Math.Round(.mdecARITU, 2)},
                             {"TNMTNO", mintTNMTNO}, {"PGMID", If(mstrPGMID, "")}}
                         For i As Integer = 0 To objPara.GetUpperBound(0)
-                            ' SQL に有る変数だけを渡す
-                            If System.Text.RegularExpressions.Regex.IsMatch(strSQL, ":" & CStr(objPara(i, 0)) & "\b") Then
-                                cmd.Parameters.Add(New OracleParameter(CStr(objPara(i, 0)), objPara(i, 1)))
-                            End If
+                            cmd.Parameters.Add(New OracleParameter(CStr(objPara(i, 0)), objPara(i, 1)))
                         Next
                     End With
                     cmd.ExecuteNonQuery()
