@@ -194,23 +194,11 @@ Namespace Global.frmYOSAN_Out
         '*　処理概要： 一覧を CSV(Shift_JIS) でプロファイルの CSV 書出しフォルダーへ
         '**********************************************************
         Private Function fncCSV出力() As Boolean
-            Dim strAPL As String = If(String.IsNullOrEmpty(gstrAPL_PATH), Application.StartupPath, gstrAPL_PATH)
-            Dim strDir As String = If(gstrIniCSV_WRITE_PATH, "").Trim()
             Dim strFile As String = ""
             Try
-                If strDir = "" Then
-                    Dim objCommDB As New clsCommDB.mclsCommDB
-                    objCommDB.mstrPATH = strAPL
-                    If objCommDB.pfc共通開始() Then strDir = If(objCommDB.Xml初期設定.XmlCSV_WRITE_PATH, "").Trim()
-                End If
-                If Path.DirectorySeparatorChar = "/"c Then strDir = strDir.Replace("\"c, "/"c)
-                If strDir = "" Then
-                    strDir = strAPL
-                ElseIf Not Path.IsPathRooted(strDir) Then
-                    strDir = Path.GetFullPath(Path.Combine(strAPL, strDir))
-                End If
-                Directory.CreateDirectory(strDir)
-                strFile = Path.Combine(strDir, "YOSAN_" & Format(Now, "yyyyMMddHHmmss") & ".csv")
+                '書出しフォルダーは起動時にプロファイルからフルパスにしたもの
+                Directory.CreateDirectory(gstrIniCSV_WRITE_PATH)
+                strFile = Path.Combine(gstrIniCSV_WRITE_PATH, "YOSAN_" & Format(Now, "yyyyMMddHHmmss") & ".csv")
 
                 Dim sb As New System.Text.StringBuilder
                 sb.Append(String.Join(",", mstr見出し)).Append(vbCrLf)
