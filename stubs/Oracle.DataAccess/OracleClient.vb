@@ -52,7 +52,7 @@ Namespace Global.Oracle.DataAccess.Client
         End Sub
 
         Public Function BeginTransaction() As OracleTransaction
-            Return New OracleTransaction(Me, mcnnPG.BeginTransaction())
+            Return New OracleTransaction(mcnnPG.BeginTransaction())
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -93,10 +93,7 @@ Namespace Global.Oracle.DataAccess.Client
 
         Private ReadOnly mtrnPG As NpgsqlTransaction
 
-        Public ReadOnly Property Connection As OracleConnection
-
-        Friend Sub New(ByVal cnnOra As OracleConnection, ByVal trnPG As NpgsqlTransaction)
-            Connection = cnnOra
+        Friend Sub New(ByVal trnPG As NpgsqlTransaction)
             mtrnPG = trnPG
         End Sub
 
@@ -133,10 +130,6 @@ Namespace Global.Oracle.DataAccess.Client
             mlstParam.Add(prmOra)
             Return prmOra
         End Function
-
-        Public Sub Clear()
-            mlstParam.Clear()
-        End Sub
     End Class
 #End Region
 
