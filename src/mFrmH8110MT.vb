@@ -1397,8 +1397,8 @@ Partial Public Class mFrmH8110MT
             Case intDX_X
                 subYMD_Get(False)
                 ' Leaving the month loads the budget, so the store and category must already be
-                ' set.
-                sub予算_Get_MAIN()
+                ' set. A month that the box has flagged is not loaded.
+                If Not txtYYYYMM.NnsErrValue Then sub予算_Get_MAIN()
         End Select
     End Sub
     Private Sub subTENPO_Get(ERR_OK As Boolean)

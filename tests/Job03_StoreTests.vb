@@ -66,31 +66,25 @@ Public Class Job03_StoreTests
             End Sub)
     End Sub
 
-    ''' <summary>年月ボックス: 13 月や数でない年月は印が立ちメッセージ、正しい年月で消えて予算が読まれる。</summary>
+    ''' <summary>年月ボックス: 13 月や数でない年月は印が立ちメッセージだけ(予算は読まず例外も出ない)、正しい年月で消えて予算が読まれる。</summary>
     <Fact>
     Public Sub MonthBox_BadMonthFlagged_RightEntryClears()
         Seed(918)
-        Dim lstErr As New List(Of String)
         Run(Sub()
-                ' 印の立った年月でも画面は予算を読みに行き例外になる(画面のコメントどおり)。ダイアログで止まらないよう受けておく
-                Dim hdl As Threading.ThreadExceptionEventHandler = Sub(o, ev) lstErr.Add(ev.Exception.Message)
-                AddHandler Application.ThreadException, hdl
-                Try
-                    Dim frm = StartMain()
-                    Dim txt = Ctl(Of NnsTextBox.NnsTextBox)(frm, "txtYYYYMM")
-                    TypeAndLeave(frm, "txtTENPO", "1")
-                    Ctl(Of ComboBox)(frm, "cmbKUBN").SelectedIndex = 0
-                    For Each strBad In {"202413", "2024/1x"}
-                        TypeAndLeave(frm, "txtYYYYMM", strBad)
-                        Assert.True(txt.NnsErrValue, strBad)
-                    Next
-                    Assert.Equal({"入力は xxxx/xx　です。", "入力は xxxx/xx　です。"}, Messages)
-                    TypeAndLeave(frm, "txtYYYYMM", "2024/05")
-                    Assert.False(txt.NnsErrValue)
-                    Assert.Equal(2, Ctl(Of GrapeCity.Win.MultiRow.GcMultiRow)(frm, "MrsYosan").RowCount)
-                Finally
-                    RemoveHandler Application.ThreadException, hdl
-                End Try
+                Dim frm = StartMain()
+                Dim txt = Ctl(Of NnsTextBox.NnsTextBox)(frm, "txtYYYYMM")
+                Dim grd = Ctl(Of GrapeCity.Win.MultiRow.GcMultiRow)(frm, "MrsYosan")
+                TypeAndLeave(frm, "txtTENPO", "1")
+                Ctl(Of ComboBox)(frm, "cmbKUBN").SelectedIndex = 0
+                For Each strBad In {"202413", "2024/1x"}
+                    TypeAndLeave(frm, "txtYYYYMM", strBad)
+                    Assert.True(txt.NnsErrValue, strBad)
+                    Assert.Equal(0, grd.RowCount)
+                Next
+                Assert.Equal({"入力は xxxx/xx　です。", "入力は xxxx/xx　です。"}, Messages)
+                TypeAndLeave(frm, "txtYYYYMM", "2024/05")
+                Assert.False(txt.NnsErrValue)
+                Assert.Equal(2, grd.RowCount)
             End Sub)
     End Sub
 
