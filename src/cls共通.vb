@@ -40,6 +40,16 @@ Namespace Global.cls共通
             Return True
         End Function
 
+        '**********************************************************
+        '*　処理概要： 日付(yyyyMMdd)の入る年月度(yyyyMM)。締日を過ぎた日は翌月度
+        '**********************************************************
+        Public Function Fnc年月度取得(ByVal intYMD As Integer) As Integer
+            Dim dtmDay As New Date(intYMD \ 10000, intYMD \ 100 Mod 100, intYMD Mod 100)
+
+            If dtmDay > Fnc締日付(dtmDay) Then dtmDay = dtmDay.AddMonths(1)
+            Return dtmDay.Year * 100 + dtmDay.Month
+        End Function
+
         '指定月(dtmMonth の年月)の締めの日。締日 0 か月の日数以上なら月末
         Private Function Fnc締日付(ByVal dtmMonth As Date) As Date
             Dim intDays As Integer = Date.DaysInMonth(dtmMonth.Year, dtmMonth.Month)

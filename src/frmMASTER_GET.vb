@@ -7,7 +7,7 @@ Namespace Global.frmMASTER_GET
 
     ''' <summary>
     ''' マスター検索画面(Home キーで開く)。mintInMaster 3:店舗(TENPO) 14:担当者(TANTO) の
-    ''' 会社 mintInKaisya のコードと名称を一覧し、選んだ行を mlngOutCD / mstrOutNM で返す。
+    ''' 会社 mintInKaisya のコードと名称(21:予算 は予算のある年月度と店舗名)を一覧し、選んだ行を mlngOutCD / mstrOutNM で返す。
     ''' 条件1・2 はフラグが立っている時だけ表示し、コードをその範囲に絞る。
     ''' 表を持たないマスター番号では一覧は空。同じインスタンスを何度でも ShowDialog できる。
     ''' </summary>
@@ -144,6 +144,7 @@ Namespace Global.frmMASTER_GET
             Select Case mintInMaster
                 Case 3 : Text = "店舗マスター検索"
                 Case 14 : Text = "担当者マスター検索"
+                Case 21 : Text = "予算マスター検索"
                 Case Else : Text = "マスター検索"
             End Select
 
@@ -191,6 +192,7 @@ Namespace Global.frmMASTER_GET
             Select Case mintInMaster
                 Case 3 : strTable = "TENPO"
                 Case 14 : strTable = "TANTO"
+                Case 21 : Return FncYOSAN_List()
                 Case Else : Return True         '表の無いマスターは空の一覧
             End Select
 
@@ -209,6 +211,34 @@ Namespace Global.frmMASTER_GET
 
             For Each drwRead As DataRow In dtbRead.Rows
                 dgvList.Rows.Add(CLng(drwRead("CD")), drwRead("NM").ToString())       'NULL の名称は ""
+            Next
+
+            If dgvList.Rows.Count > 0 Then dgvList.CurrentCell = dgvList.Rows(0).Cells(0)
+            Return True
+        End Function
+
+        '**********************************************************
+        '*　処理概要： 予算(マスター 21)のある店舗と年月度を一行ずつ一覧へ。コードは年月度(yyyyMM)、名称は店舗名
+        '*　戻　り値： True 正常 / False エラー
+        '**********************************************************
+        Private Function FncYOSAN_List() As Boolean
+            Dim lst一覧 As New SortedList(Of Long, String)      '年月度 * 100000 + 店舗 → 店舗名
+
+            '年月度は会社の締日で決まる
+            Dim objSYSTM As New clsSYSTM.mclsSYSTM With {.mcnnMate = mcnnMate, .mobjcommDB = mobjCmn}
+            objSYSTM.mudtSYSTM(0).mintKAISYA = mintInKaisya
+            objSYSTM.fncシステム_get()
+            Dim obj日付 As New cls共通.mCls日付管理 With {.mint締日 = objSYSTM.mudtSYSTM(0).mintSIME}
+            Dim dtbRead As DataTable = mobjCmn.pfcSQL_Read(mcnnMate, "frmMASTER_GET.FncYOSAN_List",
+                "SELECT DISTINCT Y.TENPO, Y.YMD, T.NM FROM YOSAN Y LEFT JOIN TENPO T ON T.KAISYA = Y.KAISYA AND T.CD = Y.TENPO" &
+                " WHERE Y.KAISYA = :KAISYA", New OracleParameter("KAISYA", mintInKaisya))
+            If dtbRead Is Nothing Then Return False
+
+            For Each drwRead As DataRow In dtbRead.Rows
+                lst一覧(obj日付.Fnc年月度取得(CInt(drwRead("YMD"))) * 100000L + CInt(drwRead("TENPO"))) = drwRead("NM").ToString()
+            Next
+            For Each kvp As KeyValuePair(Of Long, String) In lst一覧
+                dgvList.Rows.Add(kvp.Key \ 100000, kvp.Value)
             Next
 
             If dgvList.Rows.Count > 0 Then dgvList.CurrentCell = dgvList.Rows(0).Cells(0)

@@ -105,6 +105,8 @@ Namespace Global.frmYOSAN_Out
             For i As Integer = 0 To mstr列.Length - 1
                 mdtb一覧.Columns.Add(mstr列(i), If(i >= 4, GetType(Decimal), GetType(Integer)))
             Next
+            mdtb一覧.PrimaryKey = {mdtb一覧.Columns(0), mdtb一覧.Columns(1), mdtb一覧.Columns(2), mdtb一覧.Columns(3)}
+            mdtb一覧.DefaultView.Sort = "TENPO, KUBN, YYYYMM, CD"
         End Sub
 #End Region
 
@@ -138,17 +140,15 @@ Namespace Global.frmYOSAN_Out
         End Function
 
         '**********************************************************
-        '*　処理概要： 条件内の予算を 店舗, 区分, 年月, コード で月集計して一覧へ
+        '*　処理概要： 条件内の予算を 店舗, 区分, 年月(会社の締日で区切った年月度), コード で月集計して一覧へ
         '*　　　　　　 在庫は月末日にだけ保存されるので、月の合計がそのまま月末在庫
         '**********************************************************
         Private Function fnc一覧取得() As Boolean
-            Dim strSQL As String = "SELECT TENPO, KUBN, TRUNC(YMD / 100) AS YYYYMM, CD," &
-                " SUM(URIAGE) AS URIAGE, SUM(SIIRE) AS SIIRE, SUM(ARARI) AS ARARI, SUM(ZAIKO) AS ZAIKO, SUM(URIAGE1) AS BAIHEN" &
+            Dim strSQL As String = "SELECT TENPO, KUBN, YMD, CD, URIAGE, SIIRE, ARARI, ZAIKO, URIAGE1 AS BAIHEN" &
                 " FROM YOSAN WHERE KAISYA = :KAISYA"
             If mblnInCond1_Flag Then strSQL &= " AND TENPO BETWEEN :TENPO_F AND :TENPO_T"
             If mblnInCond2_Flag Then strSQL &= " AND KUBN BETWEEN :KUBN_F AND :KUBN_T"
             If fncCond3有() Then strSQL &= " AND YMD BETWEEN :YMD_F AND :YMD_T"
-            strSQL &= " GROUP BY TENPO, KUBN, TRUNC(YMD / 100), CD ORDER BY TENPO, KUBN, TRUNC(YMD / 100), CD"
 
             Dim objCommDB As New clsCommDB.mclsCommDB
             objCommDB.mstrPATH = If(String.IsNullOrEmpty(gstrAPL_PATH), Application.StartupPath, gstrAPL_PATH)
@@ -158,6 +158,11 @@ Namespace Global.frmYOSAN_Out
                 lblMSG.Text = "データベースに接続できませんでした。"
                 Return False
             End If
+            '年月度は会社の締日で決まる
+            Dim objSYSTM As New clsSYSTM.mclsSYSTM With {.mcnnMate = objCommDB.mcnnMate, .mobjcommDB = objCommDB}
+            objSYSTM.mudtSYSTM(0).mintKAISYA = mintInKaisya
+            objSYSTM.fncシステム_get()
+            Dim obj日付 As New cls共通.mCls日付管理 With {.mint締日 = objSYSTM.mudtSYSTM(0).mintSIME}
             '条件の無い変数は Nothing(渡さない)
             Dim dtbRead As DataTable = objCommDB.pfcSQL_Read(objCommDB.mcnnMate, "frmYOSAN_Out.fnc一覧取得", strSQL,
                 New OracleParameter("KAISYA", mintInKaisya),
@@ -173,17 +178,18 @@ Namespace Global.frmYOSAN_Out
                 Return False
             End If
 
+            '日別の行を 店舗, 区分, 年月度, コード の行へ足し込む
             For Each drwRead As DataRow In dtbRead.Rows
-                Dim objRow(mstr列.Length - 1) As Object
-                For i As Integer = 0 To mstr列.Length - 1
-                    If i >= 4 Then
-                        objRow(i) = If(IsDBNull(drwRead(mstr列(i))), 0D, Convert.ToDecimal(drwRead(mstr列(i))))
-                    Else
-                        objRow(i) = Convert.ToInt32(drwRead(mstr列(i)))
-                    End If
+                Dim objRow() As Object = {Convert.ToInt32(drwRead("TENPO")), Convert.ToInt32(drwRead("KUBN")),
+                    obj日付.Fnc年月度取得(Convert.ToInt32(drwRead("YMD"))), Convert.ToInt32(drwRead("CD")), 0D, 0D, 0D, 0D, 0D}
+                Dim drwSum As DataRow = mdtb一覧.Rows.Find(New Object() {objRow(0), objRow(1), objRow(2), objRow(3)})
+                If drwSum Is Nothing Then drwSum = mdtb一覧.Rows.Add(objRow)
+                For i As Integer = 4 To mstr列.Length - 1
+                    drwSum(i) = CDec(drwSum(i)) + Convert.ToDecimal(drwRead(mstr列(i)))
                 Next
-                mdtb一覧.Rows.Add(objRow)
-                dgvYOSAN.Rows.Add(objRow)
+            Next
+            For Each drv As DataRowView In mdtb一覧.DefaultView
+                dgvYOSAN.Rows.Add(drv.Row.ItemArray)
             Next
             Return True
         End Function
@@ -202,8 +208,8 @@ Namespace Global.frmYOSAN_Out
 
                 Dim sb As New System.Text.StringBuilder
                 sb.Append(String.Join(",", mstr見出し)).Append(vbCrLf)
-                For Each drw As DataRow In mdtb一覧.Rows
-                    sb.Append(String.Join(",", Array.ConvertAll(drw.ItemArray, Function(o) Convert.ToString(o, Globalization.CultureInfo.InvariantCulture)))).Append(vbCrLf)
+                For Each drv As DataRowView In mdtb一覧.DefaultView
+                    sb.Append(String.Join(",", Array.ConvertAll(drv.Row.ItemArray, Function(o) Convert.ToString(o, Globalization.CultureInfo.InvariantCulture)))).Append(vbCrLf)
                 Next
                 File.WriteAllText(strFile, sb.ToString(), System.Text.Encoding.GetEncoding("Shift_JIS"))
                 lblMSG.Text = "CSV 出力しました(" & mdtb一覧.Rows.Count & " 件): " & strFile

@@ -78,4 +78,56 @@ Public Class Job10_SearchOutputTests
             End Sub)
     End Sub
 
+    ''' <summary>締日 20 の会社 962: 21 日からは翌月度。店舗 2 の 4/15 は 2024/04 度</summary>
+    Private Shared Sub SeedSime20()
+        Seed(962, 20)
+        Exec("INSERT INTO YOSAN (KAISYA, TENPO, KUBN, CD, YMD, URIAGE, ZAIKO) VALUES" &
+             " (962, 1, 1, 10, 20240421, 100, 0), (962, 1, 1, 10, 20240520, 200, 0), (962, 1, 1, 10, 20240521, 50, 0)," &
+             " (962, 1, 1, 20, 20240520, 0, 700), (962, 2, 1, 10, 20240415, 30, 0)")
+    End Sub
+
+    ''' <summary>締日 20: 一覧と CSV の年月は年月度(締日の前後の日が同じ月の一行に足される)</summary>
+    <Fact>
+    Public Sub Output_Sime20_GroupsDaysByBudgetMonth()
+        SeedSime20()
+        Dim strRows() As String = Nothing, strMsg As String = ""
+        Run(Sub()
+                Dim frmOUT As New frmYOSAN_Out.mFrmYOSAN_OUT With {.mintInMode = 1, .mintInMaster = 21, .mintInKaisya = 962}
+                OnDialog("mFrmYOSAN_OUT", Sub(f)
+                                              strRows = Rows(f)
+                                              strMsg = Ctl(Of Label)(f, "lblMSG").Text
+                                              Ctl(Of Button)(f, "btnCancel").PerformClick()
+                                          End Sub)
+                frmOUT.ShowDialog()
+                frmOUT.Dispose()
+            End Sub)
+        Dim strAll = {"1,1,202405,10,300,0,0,0,0", "1,1,202405,20,0,0,0,700,0", "1,1,202406,10,50,0,0,0,0", "2,1,202404,10,30,0,0,0,0"}
+        Assert.Equal(strAll, strRows)
+        Dim strFile = strMsg.Substring(strMsg.IndexOf(": ") + 2)
+        Dim strCsv = IO.File.ReadAllText(strFile, Text.Encoding.GetEncoding("Shift_JIS"))
+        IO.File.Delete(strFile)
+        Assert.Equal("店舗,区分,年月,コード,売上,仕入,粗利,在庫,売変" & vbCrLf & String.Join(vbCrLf, strAll) & vbCrLf, strCsv)
+    End Sub
+
+    ''' <summary>空の年月ボックスで Home: 予算マスター検索(21)に予算のある年月度と店舗名が一行ずつ出る</summary>
+    <Fact>
+    Public Sub MonthBoxHome_ListsBudgetMonthsWithStoreNames()
+        SeedSime20()
+        Dim strRows() As String = Nothing, strTitle As String = ""
+        Run(Sub()
+                Dim frm = StartMain()
+                OnDialog("mfrmMASTER_GET", Sub(f)
+                                               strTitle = f.Text
+                                               strRows = Ctl(Of DataGridView)(f, "dgvList").Rows.Cast(Of DataGridViewRow)().
+                                                   Select(Function(r) r.Cells(0).Value.ToString() & "," & CStr(r.Cells(1).Value)).ToArray()
+                                               Job02_StaffTests.Pick(-1)(f)
+                                           End Sub)
+                Ctl(Of TextBox)(frm, "txtYYYYMM").Focus() : Pump()
+                Job03_StoreTests.Key(frm, Keys.Home)
+                Assert.Empty(Messages)
+            End Sub)
+        Assert.Equal("予算マスター検索", strTitle)
+        Assert.Equal({"202404,駅前店", "202405,本店", "202406,本店"}, strRows)
+    End Sub
+
 End Class
