@@ -16,6 +16,23 @@ Public Class Job10_SearchOutputTests
             Select(Function(r) String.Join(",", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value)))).ToArray()
     End Function
 
+    ''' <summary>一覧の行と知らせを読んで閉じる</summary>
+    Private Shared Sub ReadAndClose(f As Form, ByRef strRows() As String, ByRef strMsg As String)
+        strRows = Rows(f)
+        strMsg = Ctl(Of Label)(f, "lblMSG").Text
+        Ctl(Of Button)(f, "btnCancel").PerformClick()
+    End Sub
+
+    ''' <summary>知らせにある CSV 書出しフォルダーのファイルが、見出しと strAll の行だけを持つ(読んだら消す)</summary>
+    Private Shared Sub AssertCsv(strMsg As String, strAll() As String)
+        Assert.StartsWith("CSV 出力しました(" & strAll.Length & " 件): ", strMsg)
+        Dim strFile = strMsg.Substring(strMsg.IndexOf(": ") + 2)
+        Assert.Equal(IO.Path.GetFullPath(IO.Path.Combine(Dir, "CSV")), IO.Path.GetDirectoryName(strFile))
+        Dim strCsv = IO.File.ReadAllText(strFile, Text.Encoding.GetEncoding("Shift_JIS"))
+        IO.File.Delete(strFile)
+        Assert.Equal("店舗,区分,年月,コード,売上,仕入,粗利,在庫,売変" & vbCrLf & String.Join(vbCrLf, strAll) & vbCrLf, strCsv)
+    End Sub
+
     <Fact>
     Public Sub Output_F9_WritesCompanyBudgetsToShiftJisCsv()
         SeedBudgets()
@@ -25,9 +42,7 @@ Public Class Job10_SearchOutputTests
                 Dim frmOUT As Form = Nothing
                 OnDialog("mFrmYOSAN_OUT", Sub(f)
                                               frmOUT = f
-                                              strRows = Rows(f)
-                                              strMsg = Ctl(Of Label)(f, "lblMSG").Text
-                                              Ctl(Of Button)(f, "btnCancel").PerformClick()
+                                              ReadAndClose(f, strRows, strMsg)
                                           End Sub)
                 ' 出荷の画面定義では F9 は無効: キーを有効にして押す
                 Ctl(Of cntFkeyPanel.cntFkeyPanel)(frm, "CntFP").mcntFPintF_FUNC(9) = True
@@ -38,12 +53,7 @@ Public Class Job10_SearchOutputTests
             End Sub)
         Dim strAll = {"1,1,202405,10,1500,0,0,700,0", "1,1,202406,10,800,0,0,0,0", "1,2,202405,100,200,0,0,0,0", "2,1,202405,10,300,0,0,0,0"}
         Assert.Equal(strAll, strRows)
-        Assert.StartsWith("CSV 出力しました(4 件): ", strMsg)
-        Dim strFile = strMsg.Substring(strMsg.IndexOf(": ") + 2)
-        Assert.Equal(IO.Path.GetFullPath(IO.Path.Combine(Dir, "CSV")), IO.Path.GetDirectoryName(strFile))
-        Dim strCsv = IO.File.ReadAllText(strFile, Text.Encoding.GetEncoding("Shift_JIS"))
-        IO.File.Delete(strFile)
-        Assert.Equal("店舗,区分,年月,コード,売上,仕入,粗利,在庫,売変" & vbCrLf & String.Join(vbCrLf, strAll) & vbCrLf, strCsv)
+        AssertCsv(strMsg, strAll)
     End Sub
 
     ''' <summary>呼出側が店舗・区分・日付の範囲を決めて検索: 範囲外(別店舗・別区分・別月・別会社)は出ず、行を選べる。該当なしは知らせる</summary>
@@ -93,20 +103,13 @@ Public Class Job10_SearchOutputTests
         Dim strRows() As String = Nothing, strMsg As String = ""
         Run(Sub()
                 Dim frmOUT As New frmYOSAN_Out.mFrmYOSAN_OUT With {.mintInMode = 1, .mintInMaster = 21, .mintInKaisya = 962}
-                OnDialog("mFrmYOSAN_OUT", Sub(f)
-                                              strRows = Rows(f)
-                                              strMsg = Ctl(Of Label)(f, "lblMSG").Text
-                                              Ctl(Of Button)(f, "btnCancel").PerformClick()
-                                          End Sub)
+                OnDialog("mFrmYOSAN_OUT", Sub(f) ReadAndClose(f, strRows, strMsg))
                 frmOUT.ShowDialog()
                 frmOUT.Dispose()
             End Sub)
         Dim strAll = {"1,1,202405,10,300,0,0,0,0", "1,1,202405,20,0,0,0,700,0", "1,1,202406,10,50,0,0,0,0", "2,1,202404,10,30,0,0,0,0"}
         Assert.Equal(strAll, strRows)
-        Dim strFile = strMsg.Substring(strMsg.IndexOf(": ") + 2)
-        Dim strCsv = IO.File.ReadAllText(strFile, Text.Encoding.GetEncoding("Shift_JIS"))
-        IO.File.Delete(strFile)
-        Assert.Equal("店舗,区分,年月,コード,売上,仕入,粗利,在庫,売変" & vbCrLf & String.Join(vbCrLf, strAll) & vbCrLf, strCsv)
+        AssertCsv(strMsg, strAll)
     End Sub
 
     ''' <summary>空の年月ボックスで Home: 予算マスター検索(21)に予算のある年月度と店舗名が一行ずつ出る</summary>
