@@ -241,9 +241,11 @@ Public Class FrmH8110MT_Day
 
             '別のコード又は、別の年月でチェック
             Case 3
-                ' F3 resets the function key states and reloads the grid from the shared month
-                ' values and gdtbYosan, dropping unsaved edits.
+                ' F3 resets the function key states, clears the rows as the load does and reloads
+                ' the grid from the shared month values and gdtbYosan, dropping unsaved edits.
                 Call sub画面初期化()
+
+                MrsYosan_Day.RowCount = 0
 
                 Call Sub日予算_初期_表示()
 
