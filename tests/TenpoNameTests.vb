@@ -1,5 +1,5 @@
-''' <summary>仕事11: FncTENPO_NM_Get(起動時に読んだ店舗表から名称、無ければ 未登録)</summary>
-Public Class Job11_TenpoNameTests
+''' <summary>FncTENPO_NM_Get(起動時に読んだ店舗表から名称、無ければ 未登録)</summary>
+Public Class TenpoNameTests
 
     <Fact>
     Public Sub TenpoName_FromStoreTableLoadedAtStart()

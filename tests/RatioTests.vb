@@ -1,8 +1,8 @@
-Imports H8110MT.Tests.Job04_LoadTests
-Imports H8110MT.Tests.Job05_LastYearTests
+Imports H8110MT.Tests.LoadTests
+Imports H8110MT.Tests.LastYearTests
 
-''' <summary>仕事6: 比率(…_YSO, %)を入れると昨年実績から金額が、金額を入れると比率が決まる</summary>
-Public Class Job06_RatioTests
+''' <summary>比率(…_YSO, %)を入れると昨年実績から金額が、金額を入れると比率が決まる</summary>
+Public Class RatioTests
 
     Private Shared ReadOnly mstrItem As String() = {"URIAGE", "ARARI", "SIIRE", "ZAIKO", "BAIHEN"}
 

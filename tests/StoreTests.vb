@@ -1,7 +1,7 @@
 Imports System.Reflection
 
-''' <summary>仕事3: 店舗(名称、未登録、Home で店舗検索、プロファイルの固定店舗)と入力ボックスの規則</summary>
-Public Class Job03_StoreTests
+''' <summary>店舗(名称、未登録、Home で店舗検索、プロファイルの固定店舗)と入力ボックスの規則</summary>
+Public Class StoreTests
 
     ''' <summary>利用者が押すのと同じく、フォーカスのあるコントロールにキーを送る(KeyPreview でフォームへ)</summary>
     Friend Shared Sub Key(frm As Form, key As Keys, Optional blnUp As Boolean = False)
@@ -25,7 +25,7 @@ Public Class Job03_StoreTests
                 Assert.Equal("駅前店", txtNM.Text)
                 TypeAndLeave(frm, "txtTENPO", "7")
                 Assert.Equal("店舗未登録", txtNM.Text)
-                OnDialog("mfrmMASTER_GET", Job02_StaffTests.Pick(0, lstMaster))
+                OnDialog("mfrmMASTER_GET", StaffTests.Pick(0, lstMaster))
                 Dim txt = Ctl(Of TextBox)(frm, "txtTENPO")
                 txt.Focus() : Pump()
                 Key(frm, Keys.Home)

@@ -1,7 +1,7 @@
 Imports frmMASTER_GET
 
-''' <summary>仕事2: 担当者チェック(担当者マスター、見出し、検索、パスワード)</summary>
-Public Class Job02_StaffTests
+''' <summary>担当者チェック(担当者マスター、見出し、検索、パスワード)</summary>
+Public Class StaffTests
 
     ''' <summary>検索画面で行 intRow を選んで OK(-1 はキャンセル)</summary>
     Friend Shared Function Pick(intRow As Integer, Optional lst As List(Of Integer) = Nothing) As Action(Of Form)

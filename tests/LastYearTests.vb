@@ -1,7 +1,7 @@
-Imports H8110MT.Tests.Job04_LoadTests
+Imports H8110MT.Tests.LoadTests
 
-''' <summary>仕事5: 昨年実績(売上・粗利・仕入・月末在庫・売変)を集計明細で集めて各行に出す</summary>
-Public Class Job05_LastYearTests
+''' <summary>昨年実績(売上・粗利・仕入・月末在庫・売変)を集計明細で集めて各行に出す</summary>
+Public Class LastYearTests
 
     Private Shared ReadOnly mstrZEN As String() = {"URIAGE_ZEN", "ARARI_ZEN", "SIIRE_ZEN", "ZAIKO_ZEN", "BAIHEN_ZEN"}
 

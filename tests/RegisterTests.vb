@@ -1,7 +1,7 @@
 Imports GrapeCity.Win.MultiRow
 
-''' <summary>仕事8: F12 登録(新規・変更・削除、実行チェック、月と日別の照合、1 トランザクション、結果表示とログ、画面リセット)</summary>
-Public Class Job08_RegisterTests
+''' <summary>F12 登録(新規・変更・削除、実行チェック、月と日別の照合、1 トランザクション、結果表示とログ、画面リセット)</summary>
+Public Class RegisterTests
 
     ''' <summary>会社の予算 1 日分(無ければ Nothing): URIAGE, SIIRE, ARARI, ZAIKO, URIAGE1, ARITU</summary>
     Private Shared Function Row(intKAISYA As Integer, lngCD As Long, intYMD As Integer) As String
@@ -33,9 +33,9 @@ Public Class Job08_RegisterTests
         Dim lngLog = LogLen()
         Run(Sub()
                 Dim frm = StartMain()
-                Job04_LoadTests.LoadBudget(frm, "1", 1, "202405")
-                Dim grid = Job07_DailyTests.Grid(frm)
-                Job07_DailyTests.SetLine(grid, 0, 31000, 20000, 11000, 5000, 300)
+                LoadTests.LoadBudget(frm, "1", 1, "202405")
+                Dim grid = DailyTests.Grid(frm)
+                DailyTests.SetLine(grid, 0, 31000, 20000, 11000, 5000, 300)
                 Answers.Enqueue("No")
                 FKey(frm, 12)
                 Assert.Equal({"　新規登録処理　を実行してもいいですか？　"}, Messages)
@@ -64,17 +64,17 @@ Public Class Job08_RegisterTests
         Exec("INSERT INTO YOSAN (KAISYA, TENPO, KUBN, CD, YMD, ZAIKO) VALUES (956, 1, 1, 10, 20240531, 5000)")
         Run(Sub()
                 Dim frm = StartMain()
-                Job04_LoadTests.LoadBudget(frm, "1", 1, "202405")
-                Dim grid = Job07_DailyTests.Grid(frm)
+                LoadTests.LoadBudget(frm, "1", 1, "202405")
+                Dim grid = DailyTests.Grid(frm)
                 Assert.Equal("[ 変更処理 ]", Ctl(Of Label)(frm, "lbl処理区分").Text)
                 Assert.Equal(31000D, CDec(grid(0, "URIAGE").Value))
-                Job07_DailyTests.SetLine(grid, 0, 62000)
+                DailyTests.SetLine(grid, 0, 62000)
                 FKey(frm, 12)
                 Assert.Equal({"コード : 10　名称 : 食品" & vbCrLf & vbCrLf & "売上の月と日別合計が違います。"}, Messages)
                 Assert.Equal("31000,20000,11000,0,300,35.48", Row(956, 10, 20240501))
                 Assert.Equal(2, grid.RowCount)
 
-                Job07_DailyTests.OpenDay(grid, 0, Sub(f)
+                DailyTests.OpenDay(grid, 0, Sub(f)
                                                       FKey(f, 6)
                                                       FKey(f, 12)
                                                   End Sub)
@@ -87,7 +87,7 @@ Public Class Job08_RegisterTests
                 Assert.Equal("2000,645,354,5000,9,17.70", Row(956, 10, 20240531))
 
                 FKey(frm, 8)
-                Job04_LoadTests.LoadBudget(frm, "1", 1, "202405")
+                LoadTests.LoadBudget(frm, "1", 1, "202405")
                 Assert.Equal("[ 削除処理 ]", Ctl(Of Label)(frm, "lbl処理区分").Text)
                 FKey(frm, 12)
                 Assert.EndsWith("を,削除しました。", Ctl(Of cntFkeyPanel.cntFkeyPanel)(frm, "CntFP").mcntFPstrMsg)
@@ -104,10 +104,10 @@ Public Class Job08_RegisterTests
         Dim lngLog = LogLen()
         Run(Sub()
                 Dim frm = StartMain()
-                Dim grid = Job07_DailyTests.Grid(frm)
-                Job04_LoadTests.LoadBudget(frm, "1", 1, "202405")
-                Job07_DailyTests.SetLine(grid, 0, 31000)
-                Job07_DailyTests.SetLine(grid, 1, 15000)
+                Dim grid = DailyTests.Grid(frm)
+                LoadTests.LoadBudget(frm, "1", 1, "202405")
+                DailyTests.SetLine(grid, 0, 31000)
+                DailyTests.SetLine(grid, 1, 15000)
                 ' 読込みの後に別の端末が衣料の 1 日を登録した: 食品の行の後の INSERT が主キー違反になる
                 Exec("INSERT INTO YOSAN (KAISYA, TENPO, KUBN, CD, YMD, URIAGE) VALUES (957, 1, 1, 20, 20240501, 1)")
                 FKey(frm, 12)
@@ -119,9 +119,9 @@ Public Class Job08_RegisterTests
                 Assert.Equal(0, grid.RowCount)
 
                 Exec("DELETE FROM YOSAN WHERE KAISYA = 957")
-                Job04_LoadTests.LoadBudget(frm, "1", 1, "202405")
-                Job07_DailyTests.SetLine(grid, 0, 31000)
-                Job07_DailyTests.SetLine(grid, 1, 15000)
+                LoadTests.LoadBudget(frm, "1", 1, "202405")
+                DailyTests.SetLine(grid, 0, 31000)
+                DailyTests.SetLine(grid, 1, 15000)
                 FKey(frm, 12)
                 Assert.Single(Messages)
                 Assert.Equal(2D, Scalar("SELECT COUNT(*)", 957))

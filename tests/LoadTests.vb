@@ -1,5 +1,5 @@
-''' <summary>仕事4: 予算の読み込み(区分と年月から明細行、月の範囲、登録済み/未登録とモード)</summary>
-Public Class Job04_LoadTests
+''' <summary>予算の読み込み(区分と年月から明細行、月の範囲、登録済み/未登録とモード)</summary>
+Public Class LoadTests
 
     ''' <summary>店舗・区分・年月を入れて予算を読み込む</summary>
     Friend Shared Sub LoadBudget(frm As Form, strTENPO As String, intKUBN As Integer, strYM As String)

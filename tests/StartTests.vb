@@ -1,5 +1,5 @@
-''' <summary>仕事1: 起動(プロファイル、見出し、ファンクションキー、画面定義ファイル、DB なし)</summary>
-Public Class Job01_StartTests
+''' <summary>起動(プロファイル、見出し、ファンクションキー、画面定義ファイル、DB なし)</summary>
+Public Class StartTests
 
     <Fact>
     Public Sub Start_ShowsHeaderKeysAndWritesLayout()

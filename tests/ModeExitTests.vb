@@ -1,5 +1,5 @@
-''' <summary>仕事9: モード切替(F5-F8)、中止(F3)、Shift 面、終了(F1)でプロファイルへ書き戻し</summary>
-Public Class Job09_ModeExitTests
+''' <summary>モード切替(F5-F8)、中止(F3)、Shift 面、終了(F1)でプロファイルへ書き戻し</summary>
+Public Class ModeExitTests
 
     <Fact>
     Public Sub Modes_Cancel_ShiftPage_ExitWritesProfile()
@@ -10,16 +10,16 @@ Public Class Job09_ModeExitTests
                 Dim lbl = Ctl(Of Label)(frm, "lbl処理区分")
                 For Each t In {Tuple.Create(Keys.F6, gcolB新規, "[ 新規処理 ]"), Tuple.Create(Keys.F7, gcolB変更, "[ 変更処理 ]"),
                                Tuple.Create(Keys.F8, gcolB削除, "[ 削除処理 ]"), Tuple.Create(Keys.F5, gcolBフリー, "")}
-                    Job03_StoreTests.Key(frm, t.Item1)
+                    StoreTests.Key(frm, t.Item1)
                     Assert.Equal(t.Item2, frm.BackColor)
                     Assert.Equal(t.Item3, lbl.Text)
                 Next
                 ' F3: 読み込んだ予算を捨て、入力をやり直せる画面へ
-                Job04_LoadTests.LoadBudget(frm, "1", 1, "202405")
+                LoadTests.LoadBudget(frm, "1", 1, "202405")
                 Dim grid = Ctl(Of GrapeCity.Win.MultiRow.GcMultiRow)(frm, "MrsYosan")
                 Assert.Equal(2, grid.RowCount)
                 Assert.False(Ctl(Of TextBox)(frm, "txtYYYYMM").Enabled)
-                Job03_StoreTests.Key(frm, Keys.F3)
+                StoreTests.Key(frm, Keys.F3)
                 Assert.Equal(0, grid.RowCount)
                 For Each strName In {"txtTENPO", "cmbKUBN", "txtYYYYMM"}
                     Assert.True(Ctl(Of Control)(frm, strName).Enabled, strName)
@@ -27,17 +27,17 @@ Public Class Job09_ModeExitTests
                 Assert.Equal("", Ctl(Of TextBox)(frm, "txtYYYYMM").Text)
                 ' Shift を押す間は Shift 面(F1 担当者・F5 設定、無効)、離すと通常面
                 Dim btnF1 = Ctl(Of Button)(frm, "btnF1")
-                Job03_StoreTests.Key(frm, Keys.ShiftKey)
+                StoreTests.Key(frm, Keys.ShiftKey)
                 Assert.Equal("担当者", btnF1.Text)
                 Assert.Equal("F1 ", Ctl(Of Label)(frm, "lblF1").Text)
                 Assert.Equal("設定", Ctl(Of Button)(frm, "btnF5").Text)
                 Assert.False(btnF1.Enabled)
-                Job03_StoreTests.Key(frm, Keys.ShiftKey, True)
+                StoreTests.Key(frm, Keys.ShiftKey, True)
                 Assert.Equal("終了", btnF1.Text)
                 Assert.True(btnF1.Enabled)
                 ' F1: 終了して担当者・担当Level・最後の CSV 書出し先を書き戻す
                 gstrIniCSV_WRITE_PATHLast = IO.Path.Combine(Dir, "CSV915")
-                Job03_StoreTests.Key(frm, Keys.F1)
+                StoreTests.Key(frm, Keys.F1)
                 Assert.True(frm.IsDisposed OrElse Not frm.Visible)
                 Assert.Empty(Messages)
             End Sub)

@@ -1,5 +1,5 @@
-''' <summary>仕事10: 予算一覧(frmYOSAN_Out): 呼出側の範囲内の予算を一覧し、出力モードでは CSV(Shift_JIS) に書く</summary>
-Public Class Job10_SearchOutputTests
+''' <summary>予算一覧(frmYOSAN_Out): 呼出側の範囲内の予算を一覧し、出力モードでは CSV(Shift_JIS) に書く</summary>
+Public Class SearchOutputTests
 
     ''' <summary>会社 960 の予算(範囲の内と外)と、別会社 961 の予算</summary>
     Private Shared Sub SeedBudgets()
@@ -123,10 +123,10 @@ Public Class Job10_SearchOutputTests
                                                strTitle = f.Text
                                                strRows = Ctl(Of DataGridView)(f, "dgvList").Rows.Cast(Of DataGridViewRow)().
                                                    Select(Function(r) r.Cells(0).Value.ToString() & "," & CStr(r.Cells(1).Value)).ToArray()
-                                               Job02_StaffTests.Pick(-1)(f)
+                                               StaffTests.Pick(-1)(f)
                                            End Sub)
                 Ctl(Of TextBox)(frm, "txtYYYYMM").Focus() : Pump()
-                Job03_StoreTests.Key(frm, Keys.Home)
+                StoreTests.Key(frm, Keys.Home)
                 Assert.Empty(Messages)
             End Sub)
         Assert.Equal("予算マスター検索", strTitle)

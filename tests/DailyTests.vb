@@ -1,8 +1,8 @@
 Imports System.Reflection
 Imports GrapeCity.Win.MultiRow
 
-''' <summary>仕事7: 日別(日付と曜日、月合計、F6 日分割、日の修正で月を再集計、F12 確定で行へ返す、F8/F3/F1)</summary>
-Public Class Job07_DailyTests
+''' <summary>日別(日付と曜日、月合計、F6 日分割、日の修正で月を再集計、F12 確定で行へ返す、F8/F3/F1)</summary>
+Public Class DailyTests
 
     Friend Shared Function Grid(frm As Form, Optional strName As String = "MrsYosan") As GcMultiRow
         Return Ctl(Of GcMultiRow)(frm, strName)
@@ -64,11 +64,11 @@ Public Class Job07_DailyTests
         Seed(950)
         Run(Sub()
                 Dim frm = StartMain()
-                Job04_LoadTests.LoadBudget(frm, "1", 1, "202405")
-                Dim grid = Job07_DailyTests.Grid(frm)
+                LoadTests.LoadBudget(frm, "1", 1, "202405")
+                Dim grid = DailyTests.Grid(frm)
                 SetLine(grid, 0, 100000, 60000, 40000, 5000, 1000)
                 OpenDay(grid, 0, Sub(f)
-                                     Dim day = Job07_DailyTests.Grid(f, "MrsYosan_Day")
+                                     Dim day = DailyTests.Grid(f, "MrsYosan_Day")
                                      Assert.Equal(31, day.RowCount)
                                      Assert.Equal("2024/05/01", CStr(day(0, "YMD").Value))
                                      Assert.Equal("水", CStr(day(0, "YOUBI").Value))
@@ -111,8 +111,8 @@ Public Class Job07_DailyTests
         Seed(951)
         Run(Sub()
                 Dim frm = StartMain()
-                Job04_LoadTests.LoadBudget(frm, "1", 1, "202405")
-                Dim grid = Job07_DailyTests.Grid(frm)
+                LoadTests.LoadBudget(frm, "1", 1, "202405")
+                Dim grid = DailyTests.Grid(frm)
                 SetLine(grid, 0, 31000)
                 OpenDay(grid, 0, Sub(f)
                                      FKey(f, 6)
@@ -122,7 +122,7 @@ Public Class Job07_DailyTests
                 ' 分割の後に行の月を変えた
                 SetLine(grid, 0, 40000)
                 OpenDay(grid, 0, Sub(f)
-                                     Dim day = Job07_DailyTests.Grid(f, "MrsYosan_Day")
+                                     Dim day = DailyTests.Grid(f, "MrsYosan_Day")
                                      Assert.Equal({"売上の月と日別合計が違います。"}, Messages)
                                      FKey(f, 12)
                                      Assert.True(f.Visible)
