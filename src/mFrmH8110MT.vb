@@ -1304,7 +1304,6 @@ Partial Public Class mFrmH8110MT
     Private Sub subTANTO_Get(blnCheck As Boolean)
         Dim lngTANTO As Long
         Dim blnDAT As Boolean
-        Dim intRENUM As Integer
 
         mblnERR_On = True
         If mblnChk_Cancel = False Then
@@ -1402,7 +1401,6 @@ Partial Public Class mFrmH8110MT
         End Select
     End Sub
     Private Sub subTENPO_Get(ERR_OK As Boolean)
-        Dim intTENPO As Integer
         Dim blnDAT As Boolean
 
         mblnERR_On = True
@@ -1493,11 +1491,6 @@ Partial Public Class mFrmH8110MT
     Private Function fncYOSAN_Rec_Chk() As Boolean
         Dim ret As Boolean
         Dim lngCnt As Integer
-        Dim resint2 As Integer         '処理区分
-        Dim lngResint As Long
-        Dim lngRECCNT As Long
-        Dim lngGyo As Long
-        Dim resint As Integer
 
         ' Whether a record already exists decides the mode. Found goes to sub判定_Get, which edits
         ' the existing budget. Not found goes to sub判定_Noget, which enters a new one.
@@ -1536,8 +1529,6 @@ Partial Public Class mFrmH8110MT
     End Function
     '予算データ処理区分判定処理
     Private Sub sub判定_Get(intTENPO As Integer, intYYYYMM As Integer)
-        Dim strMode As String
-        Dim strMSG As String
         ' The intYYYYMM argument is replaced by the text box value. Stripping "/" turns yyyy/MM
         ' text into a yyyyMM integer.
         intYYYYMM = txtYYYYMM.Text.Replace("/", "")
@@ -1587,8 +1578,6 @@ Partial Public Class mFrmH8110MT
         End If
     End Sub
     Private Sub sub判定_Noget(intTENPO As Integer, intYYYYMM As Integer)
-        Dim strMode As String
-        Dim strMSG As String
 
         ' Only mode 0 or 1 may start a new entry. Modes 2 and 3 are refused as not registered.
         If mint処理区分 = 0 Or mint処理区分 = 1 Then
@@ -3528,18 +3517,7 @@ Partial Public Class mFrmH8110MT
     ''' Loads inventory totals for the store, limited to the department code range, into gDBTable3.
     ''' </summary>
     Private Sub subZaiko()
-        Const cstr売掛 As String = "売掛"
-        Const cstr仕入 As String = "仕入"
-        Const cstr在庫 As String = "在庫"
-        Const cint売掛 As Integer = 1
-        Const cint仕入 As Integer = 2
         Const cint在庫 As Integer = 3
-
-        Dim strKUBUN As String
-        Dim intZENTOU As Integer
-        Dim intZENMATU As Integer
-        Dim int予算年月Befor As Integer
-        Dim int予算年月Before As Integer
 
 
         With gFrm集計明細
@@ -3667,18 +3645,7 @@ Partial Public Class mFrmH8110MT
     ''' date, into gDBTable1.
     ''' </summary>
     Private Sub subUriake_S()
-        Const cstr売掛 As String = "売掛"
-        Const cstr仕入 As String = "仕入"
-        Const cstr在庫 As String = "在庫"
         Const cint売掛 As Integer = 1
-        Const cint仕入 As Integer = 2
-        Const cint在庫 As Integer = 3
-
-        Dim strKUBUN As String
-        Dim intZENTOU As Integer
-        Dim intZENMATU As Integer
-        Dim int予算年月Befor As Integer
-        Dim int予算年月Before As Integer
 
 
         With gFrm集計明細
@@ -3737,18 +3704,7 @@ Partial Public Class mFrmH8110MT
     ''' Loads purchases for the store and the supplier code range into gDBTable2.
     ''' </summary>
     Private Sub subSiire_S()
-        Const cstr売掛 As String = "売掛"
-        Const cstr仕入 As String = "仕入"
-        Const cstr在庫 As String = "在庫"
-        Const cint売掛 As Integer = 1
         Const cint仕入 As Integer = 2
-        Const cint在庫 As Integer = 3
-
-        Dim strKUBUN As String
-        Dim intZENTOU As Integer
-        Dim intZENMATU As Integer
-        Dim int予算年月Befor As Integer
-        Dim int予算年月Before As Integer
 
 
         With gFrm集計明細
@@ -3800,18 +3756,7 @@ Partial Public Class mFrmH8110MT
     ''' department range.
     ''' </summary>
     Private Sub subZaiko_S()
-        Const cstr売掛 As String = "売掛"
-        Const cstr仕入 As String = "仕入"
-        Const cstr在庫 As String = "在庫"
-        Const cint売掛 As Integer = 1
-        Const cint仕入 As Integer = 2
         Const cint在庫 As Integer = 3
-
-        Dim strKUBUN As String
-        Dim intZENTOU As Integer
-        Dim intZENMATU As Integer
-        Dim int予算年月Befor As Integer
-        Dim int予算年月Before As Integer
 
 
         With gFrm集計明細
@@ -3924,18 +3869,7 @@ Partial Public Class mFrmH8110MT
     ''' Receivables for the store and the staff code range go into gDBTable1.
     ''' </summary>
     Private Sub subUriake_t()
-        Const cstr売掛 As String = "売掛"
-        Const cstr仕入 As String = "仕入"
-        Const cstr在庫 As String = "在庫"
         Const cint売掛 As Integer = 1
-        Const cint仕入 As Integer = 2
-        Const cint在庫 As Integer = 3
-
-        Dim strKUBUN As String
-        Dim intZENTOU As Integer
-        Dim intZENMATU As Integer
-        Dim int予算年月Befor As Integer
-        Dim int予算年月Before As Integer
 
 
         With gFrm集計明細
@@ -3993,18 +3927,7 @@ Partial Public Class mFrmH8110MT
     ''' Purchases for the store and the staff code range go into gDBTable2.
     ''' </summary>
     Private Sub subSiire_t()
-        Const cstr売掛 As String = "売掛"
-        Const cstr仕入 As String = "仕入"
-        Const cstr在庫 As String = "在庫"
-        Const cint売掛 As Integer = 1
         Const cint仕入 As Integer = 2
-        Const cint在庫 As Integer = 3
-
-        Dim strKUBUN As String
-        Dim intZENTOU As Integer
-        Dim intZENMATU As Integer
-        Dim int予算年月Befor As Integer
-        Dim int予算年月Before As Integer
 
 
         With gFrm集計明細
@@ -4053,18 +3976,7 @@ Partial Public Class mFrmH8110MT
     ''' condition off.
     ''' </summary>
     Private Sub subZaiko_T()
-        Const cstr売掛 As String = "売掛"
-        Const cstr仕入 As String = "仕入"
-        Const cstr在庫 As String = "在庫"
-        Const cint売掛 As Integer = 1
-        Const cint仕入 As Integer = 2
         Const cint在庫 As Integer = 3
-
-        Dim strKUBUN As String
-        Dim intZENTOU As Integer
-        Dim intZENMATU As Integer
-        Dim int予算年月Befor As Integer
-        Dim int予算年月Before As Integer
 
 
         With gFrm集計明細
