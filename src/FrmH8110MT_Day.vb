@@ -134,7 +134,7 @@ Public Class FrmH8110MT_Day
         End With
 
         mconCONTROL = txtYYYYMM
-        mint処理区分 = 0
+        mint処理区分 = フリー
         Call sub画面初期化()
 
         mblnChk_Cancel = False
@@ -145,15 +145,15 @@ Public Class FrmH8110MT_Day
         txtYYYYMM.Text = Format(gintYYYYMM, "####/##")
 
         Select Case gintKUBN
-            Case 1
+            Case C_int部門
                 lblCDnm.Text = "部門"
-            Case 2
+            Case C_int仕入先
                 lblCDnm.Text = "仕入先"
-            Case 3
+            Case C_int担当者
                 lblCDnm.Text = "担当者"
-            Case 4
+            Case C_int店舗
                 lblCDnm.Text = "店舗"
-            Case 5
+            Case C_intバイヤー
                 lblCDnm.Text = "バイヤー"
 
         End Select
@@ -207,7 +207,7 @@ Public Class FrmH8110MT_Day
 
         ' Only modes below 3 are taken over from the settings; otherwise the value set before this
         ' call stays.
-        If gintIniメンテMode < 3 Then mint処理区分 = gintIniメンテMode
+        If gintIniメンテMode < 削除 Then mint処理区分 = gintIniメンテMode
     End Sub
 
     Private Sub Frm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown

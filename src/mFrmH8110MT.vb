@@ -642,7 +642,7 @@ Partial Public Class mFrmH8110MT
 
 
         '画面⇔項目の連動性
-        mint処理区分 = 0
+        mint処理区分 = フリー
         Call sub処理区分画面設定()
 
         'ｲﾌﾞﾆﾝｸﾞ-------------------------------------------------------------------------------
@@ -855,7 +855,7 @@ Partial Public Class mFrmH8110MT
         Fkey(17) = False
 
         '画面⇔項目の連動性
-        mint処理区分 = 0
+        mint処理区分 = フリー
         Call sub処理区分画面設定()
 
 
@@ -866,7 +866,7 @@ Partial Public Class mFrmH8110MT
         mblnChk_Cancel = False
         ' Only modes 0 to 2 (free, new, change) can be the starting mode. Delete (3) or higher
         ' never starts preselected.
-        If gintIniメンテMode < 3 Then
+        If gintIniメンテMode < 削除 Then
             mint処理区分 = gintIniメンテMode
             Call sub処理区分画面設定()
         End If
@@ -1009,7 +1009,7 @@ Partial Public Class mFrmH8110MT
         If e = 5 Then
 
             ' F5 to F8 select modes 0 to 3 (free, new, change, delete).
-            mint処理区分 = 0
+            mint処理区分 = フリー
 
             Call sub処理区分画面設定()
             Exit Sub
@@ -1017,21 +1017,21 @@ Partial Public Class mFrmH8110MT
         'F6キーが押された場合の処理
         If e = 6 Then
 
-            mint処理区分 = 1
+            mint処理区分 = 新規
             Call sub処理区分画面設定()
             Exit Sub
         End If
         'F7キーが押された場合の処理
         If e = 7 Then
 
-            mint処理区分 = 2
+            mint処理区分 = 変更
             Call sub処理区分画面設定()
             Exit Sub
         End If
         'F8キーが押された場合の処理
         If e = 8 Then
 
-            mint処理区分 = 3
+            mint処理区分 = 削除
             Call sub処理区分画面設定()
             Exit Sub
         End If
@@ -1137,27 +1137,27 @@ Partial Public Class mFrmH8110MT
         ' A mode outside 0 to 4 matches no case and leaves the colours and label as they were.
         Select Case mint処理区分
 
-            Case 0 '空白
+            Case フリー '空白
                 BackColor = gcolBフリー
                 lbl処理区分.ForeColor = gcolFフリー
                 lbl処理区分.Text = gstrフリー処理
 
-            Case 1 '1:=新規
+            Case 新規
                 BackColor = gcolB新規
                 lbl処理区分.ForeColor = gcolF新規
                 lbl処理区分.Text = gstr新規処理
 
-            Case 2   '2:=変更
+            Case 変更
                 BackColor = gcolB変更
                 lbl処理区分.ForeColor = gcolF変更
                 lbl処理区分.Text = gstr変更処理
 
-            Case 3  '3:=削除
+            Case 削除
                 BackColor = gcolB削除
                 lbl処理区分.ForeColor = gcolF削除
                 lbl処理区分.Text = gstr削除処理
 
-            Case 4  '4:=印字
+            Case 出力
                 BackColor = gcolB印字
                 lbl処理区分.ForeColor = gcolF印字
                 lbl処理区分.Text = gstr印字処理
@@ -1437,30 +1437,30 @@ Partial Public Class mFrmH8110MT
         ' the selection, and any other text with no selection leaves gintKUBN unchanged.
         Select Case cmbKUBN.SelectedIndex
             Case 0
-                gintKUBN = 1
+                gintKUBN = C_int部門
             Case 1
-                gintKUBN = 2
+                gintKUBN = C_int仕入先
             Case 2
-                gintKUBN = 3
+                gintKUBN = C_int担当者
             Case 3
-                gintKUBN = 4
+                gintKUBN = C_int店舗
             Case 4
-                gintKUBN = 5
+                gintKUBN = C_intバイヤー
         End Select
         If cmbKUBN.Text = "1" Then
-            gintKUBN = 1
+            gintKUBN = C_int部門
         End If
         If cmbKUBN.Text = "2" Then
-            gintKUBN = 2
+            gintKUBN = C_int仕入先
         End If
         If cmbKUBN.Text = "3" Then
-            gintKUBN = 3
+            gintKUBN = C_int担当者
         End If
         If cmbKUBN.Text = "4" Then
-            gintKUBN = 4
+            gintKUBN = C_int店舗
         End If
         If cmbKUBN.Text = "5" Then
-            gintKUBN = 5
+            gintKUBN = C_intバイヤー
         End If
     End Sub
     Private Sub subYMD_Get(ERR_OK As Boolean)
@@ -1506,15 +1506,15 @@ Partial Public Class mFrmH8110MT
             ' supplies the code.
             For lngCnt = 0 To gintMAXCD
                 Select Case gintKUBN
-                    Case 1  '部門マスタ入力
+                    Case C_int部門  '部門マスタ入力
                         gobjYOSAN.mlngCD = gobjBUMON.mudtBUMON(lngCnt).mintCD
-                    Case 2  '仕入先マスタ入力
+                    Case C_int仕入先  '仕入先マスタ入力
                         gobjYOSAN.mlngCD = gobjSIIRE.mudtSIIRE(lngCnt).mintCD
-                    Case 3  '担当者マスタ入力
+                    Case C_int担当者  '担当者マスタ入力
                         gobjYOSAN.mlngCD = gobjTANTO.mudtTANTO(lngCnt).mlngCD
-                    Case 4  '店舗マスタ入力
+                    Case C_int店舗  '店舗マスタ入力
                         gobjYOSAN.mlngCD = gobjTENPO.mudtTENPO(lngCnt).mintCD
-                    Case 5  'カテゴリーマスタ
+                    Case C_intバイヤー
                         gobjYOSAN.mlngCD = gobjTANTO.mudtTANTO(lngCnt).mlngCD
                 End Select
                 gobjYOSAN.fnc予算_get(lngCnt)
@@ -1539,10 +1539,10 @@ Partial Public Class mFrmH8110MT
         gobjYOSAN.mintYYYYMM = intYYYYMM
 
         '20150323
-        If mint処理区分 = 0 Or mint処理区分 = 2 Or mint処理区分 = 3 Then
+        If mint処理区分 = フリー Or mint処理区分 = 変更 Or mint処理区分 = 削除 Then
 
-            If mint処理区分 = 0 Then
-                mint処理区分 = 2
+            If mint処理区分 = フリー Then
+                mint処理区分 = 変更
             End If
             Call sub処理区分画面設定()
             ' The Fkey flags must be set before subFkey_Function, which applies them to the
@@ -1580,8 +1580,8 @@ Partial Public Class mFrmH8110MT
     Private Sub sub判定_Noget(intTENPO As Integer, intYYYYMM As Integer)
 
         ' Only mode 0 or 1 may start a new entry. Modes 2 and 3 are refused as not registered.
-        If mint処理区分 = 0 Or mint処理区分 = 1 Then
-            mint処理区分 = 1
+        If mint処理区分 = フリー Or mint処理区分 = 新規 Then
+            mint処理区分 = 新規
             Call sub処理区分画面設定()
 
             Fkey(3) = True
@@ -2564,27 +2564,27 @@ Partial Public Class mFrmH8110MT
 
         ' Kind 4, and any value not listed here, adds no filter beyond the store and date.
         Select Case gintKUBN
-            Case 1 'Ａ．部門別
+            Case C_int部門 'Ａ．部門別
                 gPara基本(6).intGroup = 1
                 gPara基本(6).blnWhereFlag = True
                 gPara基本(6).lngFrom = gobjBUMON.mudtBUMON(0).mintCD
                 gPara基本(6).lngTo = gobjBUMON.mudtBUMON(gintMAXCD - 1).mintCD
 
-            Case 2 'Ｂ．仕入先別
+            Case C_int仕入先 'Ｂ．仕入先別
                 gPara基本(7).intGroup = 1
                 gPara基本(7).blnWhereFlag = True
                 gPara基本(7).lngFrom = gobjSIIRE.mudtSIIRE(0).mintCD
                 gPara基本(7).lngTo = gobjSIIRE.mudtSIIRE(gintMAXCD - 1).mintCD
 
-            Case 3 'Ｃ．担当者別
+            Case C_int担当者 'Ｃ．担当者別
                 gPara基本(11).intGroup = 1
                 gPara基本(11).blnWhereFlag = True
                 gPara基本(11).lngFrom = gobjTANTO.mudtTANTO(0).mlngCD
                 gPara基本(11).lngTo = gobjTANTO.mudtTANTO(gintMAXCD - 1).mlngCD
 
-            Case 4 'Ｄ．店舗別
+            Case C_int店舗 'Ｄ．店舗別
 
-            Case 5 'Ｅ．バイヤー別予算書
+            Case C_intバイヤー 'Ｅ．バイヤー別予算書
                 '分類
                 gPara基本(34).blnWhereFlag = True
                 gPara基本(34).intGroup = 1
@@ -2672,13 +2672,13 @@ Partial Public Class mFrmH8110MT
         ' The chosen master sets gintMAXCD and the code arrays, which the DataTable build and the
         ' grid both read, so this must run before them. Codes 3 and 5 share the staff master.
         Select Case gintKUBN
-            Case 1          '部門
+            Case C_int部門          '部門
                 subKubn_Bumon()
-            Case 2          '仕入先
+            Case C_int仕入先          '仕入先
                 subKubn_Siire()
-            Case 3, 5       '担当者、バイヤー
+            Case C_int担当者, C_intバイヤー       '担当者、バイヤー
                 subKubn_Tanto()
-            Case 4         '店舗
+            Case C_int店舗         '店舗
                 subKubn_tenpo()
         End Select
 
@@ -2844,23 +2844,23 @@ Partial Public Class mFrmH8110MT
             '   コード名称設定
             '------------------------------------------------------------------
             Select Case gintKUBN
-                Case 1
+                Case C_int部門
                     lngCode = gobjBUMON.mudtBUMON(intCnt).mintCD
                     W_str = CStr(gobjBUMON.mudtBUMON(intCnt).mstrNM)
-                Case 2
+                Case C_int仕入先
                     lngCode = gobjSIIRE.mudtSIIRE(intCnt).mintCD
                     W_str = CStr(gobjSIIRE.mudtSIIRE(intCnt).mstrNM)
-                Case 3
+                Case C_int担当者
                     lngCode = gobjTANTO.mudtTANTO(intCnt).mlngCD
                     W_str = CStr(gobjTANTO.mudtTANTO(intCnt).mstrNM)
-                Case 4
+                Case C_int店舗
                     ' Store mode keys its single row with code 0 and the store's name.
                     lngCode = 0
                     W_str = "店舗"
                     lngCode = 0
                     W_str = CStr(gobjTENPO.mudtTENPO(intCnt).mstrNM)
 
-                Case 5
+                Case C_intバイヤー
                     lngCode = gobjTANTO.mudtTANTO(intCnt).mlngCD
                     W_str = CStr(gobjTANTO.mudtTANTO(intCnt).mstrNM)
             End Select
@@ -2922,7 +2922,7 @@ Partial Public Class mFrmH8110MT
                     MrsYosan.Item(iForm_R, "LINE").Value = Format(iForm_R + 1, "0")
 
                     Select Case gintKUBN
-                        Case 4
+                        Case C_int店舗
                             MrsYosan.Item(iForm_R, "CD").Value = Format(CInt(.Item("CD")), "0")
                         Case Else
                             MrsYosan.Item(iForm_R, "CD").Value = Format(CInt(.Item("CD")), "0")
@@ -2954,19 +2954,19 @@ Partial Public Class mFrmH8110MT
     Private Sub sub昨年実績_Get()
 
         Select Case gintKUBN
-            Case 1 ':'部門
+            Case C_int部門 ':'部門
                 subBumon_Yosan()
 
-            Case 2 ':'仕入先
+            Case C_int仕入先 ':'仕入先
                 subSIIRE_Yosan()
 
-            Case 3 ':'担当者
+            Case C_int担当者 ':'担当者
                 subTANTO_Yosan()
 
-            Case 4 ':'店舗 '================================20221018
+            Case C_int店舗 ':'店舗 '================================20221018
                 subTENPO_YOSAN()
 
-            Case 5 ':'ﾊﾞｲﾔｰ
+            Case C_intバイヤー ':'ﾊﾞｲﾔｰ
                 subBUYER_YOSAN()
 
 
@@ -2975,7 +2975,7 @@ Partial Public Class mFrmH8110MT
         ' Store mode reads single-row totals through subLastYear_2; every other kind matches
         ' result rows to grid rows by code.
         Select Case gintKUBN
-            Case 4 '20221018
+            Case C_int店舗 '20221018
                 subLastYear_2()
             Case Else
                 subLastYear_1()
@@ -4048,11 +4048,11 @@ Partial Public Class mFrmH8110MT
 
         Select Case gintKUBN
 
-            Case 1
+            Case C_int部門
                 Call subGetBUMON_NM()
-            Case 2
+            Case C_int仕入先
                 Call subGetSIIRE_NM()
-            Case 3
+            Case C_int担当者
                 Call subGetTANTO_NM()
         End Select
 
@@ -4134,7 +4134,7 @@ Partial Public Class mFrmH8110MT
         gintYYYYMM = CInt(Me.txtYYYYMM.Text.Replace("/", ""))
         ' A zero category falls back to the stored value, so the checks and messages below always
         ' see the last category chosen.
-        If mint処理区分 = 0 Then
+        If mint処理区分 = フリー Then
             mint処理区分 = mint処理区分Stock
 
 
@@ -4153,11 +4153,11 @@ Partial Public Class mFrmH8110MT
 
 
             '連動チェックOK
-            If (mint処理区分 = 1) Then
+            If (mint処理区分 = 新規) Then
                 strMSG = "　新規登録処理　を実行してもいいですか？　"
-            ElseIf (mint処理区分 = 2) Then
+            ElseIf (mint処理区分 = 変更) Then
                 strMSG = "　変更登録処理　を実行してもいいですか？　"
-            ElseIf (mint処理区分 = 3) Then
+            ElseIf (mint処理区分 = 削除) Then
                 strMSG = "　削除処理　を実行してもいいですか？　"
             End If
             ' Any category other than 1 to 3 leaves the message empty, so the prompt appears
@@ -4172,7 +4172,7 @@ Partial Public Class mFrmH8110MT
 
 
         ' Deletion first prepares the budget table, so this must run before the main run.
-        If (mint処理区分 = 3) Then
+        If (mint処理区分 = 削除) Then
             Call subgdtbYosan_Del_Set()
         End If
         If Fnc予算実行_main() = True Then        '予算実行
@@ -4180,22 +4180,22 @@ Partial Public Class mFrmH8110MT
             ' A code outside 1 to 5 leaves the label empty, and the message and log still go out
             ' without it.
             Select Case gintKUBN
-                Case 1
+                Case C_int部門
                     strKUBUN = " 1:部門"
-                Case 2
+                Case C_int仕入先
                     strKUBUN = " 2:仕入"
-                Case 3
+                Case C_int担当者
                     strKUBUN = " 3:担当者"
-                Case 4
+                Case C_int店舗
                     strKUBUN = " 4:店舗"
-                Case 5
+                Case C_intバイヤー
                     strKUBUN = " 5:バイヤー"
 
             End Select
 
 
             Select Case mint処理区分
-                Case 1 ' 新規 
+                Case 新規
                     ' The format puts the slash back, so 202405 is shown as "2024/05".
                     Me.CntFP.mcntFPstrMsg = "店舗 : " & gintTENPO & _
                                                 ",区分 : " & strKUBUN & _
@@ -4208,7 +4208,7 @@ Partial Public Class mFrmH8110MT
                                                 ",予算年月 : " & Format(gintYYYYMM, "####/##") & _
                                    " を,新規登録しました。" + ", 担当者:" & glngIni担当者)
 
-                Case 2 ' 変更
+                Case 変更
                     Me.CntFP.mcntFPstrMsg = "店舗 : " & gintTENPO & _
                                                 ",区分 : " & strKUBUN & _
                                                 ",予算年月 : " & Format(gintYYYYMM, "####/##") & _
@@ -4219,7 +4219,7 @@ Partial Public Class mFrmH8110MT
                                                 ",予算年月 : " & Format(gintYYYYMM, "####/##") & _
                                    " を,変更登録しました。" + ", 担当者:" & glngIni担当者)
 
-                Case 3 ' 削除
+                Case 削除
                     Me.CntFP.mcntFPstrMsg = "店舗 : " & gintTENPO & _
                                                 ",区分 : " & strKUBUN & _
                                                 ",予算年月 : " & Format(gintYYYYMM, "####/##") & _
