@@ -5,7 +5,7 @@ Public Class FrmH8110MT_Day
 
     Private mintMax_項目 As Integer = 5
 
-    Private Fkey(24) As Boolean 'X29.04.22 INT ⇒ BOOLEAN
+    Private Fkey(cntFkeyPanel.cntFkeyPanel.C_intMAX) As Boolean 'X29.04.22 INT ⇒ BOOLEAN
     Private mblnChk_Cancel As Boolean
     Private mblnERR_On As Boolean
     Private mblnFButton_On As Boolean
@@ -189,18 +189,18 @@ Public Class FrmH8110MT_Day
 #End Region
 
     Private Sub sub画面初期化()
-        Fkey(1) = True
-        Fkey(3) = True
-        Fkey(12) = True
+        Fkey(F終了) = True
+        Fkey(F中止) = True
+        Fkey(F実行) = True
 
-        Fkey(5) = False
+        Fkey(Fフリー) = False
         Fkey(6) = True
         Fkey(7) = False
         Fkey(8) = True
-        Fkey(9) = False
-        Fkey(11) = False
-        Fkey(13) = False
-        Fkey(17) = False
+        Fkey(F出力) = False
+        Fkey(F検索) = False
+        Fkey(F担当) = False
+        Fkey(F設定) = False
         Call subFkey_Function()
 
         mblnChk_Cancel = False
@@ -221,7 +221,7 @@ Public Class FrmH8110MT_Day
         End If
     End Sub
 
-    Private Sub CntFP_cntFkey_Mouse(ByVal e As Boolean, ByVal intI As Integer) Handles CntFP.cntFkey_Mouse
+    Private Sub CntFP_cntFkey_Mouse(ByVal blnOn As Boolean, ByVal intKey As Integer) Handles CntFP.cntFkey_Mouse
         'cntFkeyPanel上にMouseがありますから 全てのフォーカスを無効にする処理を行います
         mblnCntFP = True
     End Sub
@@ -231,16 +231,16 @@ Public Class FrmH8110MT_Day
         mblnCntFP = False
     End Sub
 
-    Private Sub CntFP_cntFkey_Down(ByVal e As Integer) Handles CntFP.cntFkey_Down
+    Private Sub CntFP_cntFkey_Down(ByVal intKey As Integer) Handles CntFP.cntFkey_Down
 
-        Select Case e
+        Select Case intKey
 
             '終了
-            Case 1
+            Case F終了
                 Me.Close()
 
             '別のコード又は、別の年月でチェック
-            Case 3
+            Case F中止
                 ' F3 resets the function key states, clears the rows as the load does and reloads
                 ' the grid from the shared month values and gdtbYosan, dropping unsaved edits.
                 Call sub画面初期化()
@@ -255,7 +255,7 @@ Public Class FrmH8110MT_Day
             Case 8
                 Call Sub自動_日分配削除()
 
-            Case 12
+            Case F実行
 
                 ' Month totals are copied to the shared values and the day rows are written only
                 ' after every item matches. Nothing is written if the check fails, and the form

@@ -52,7 +52,7 @@ Partial Public Class mFrmH8110MT
     ''' <summary>
     ''' Upper bound 24 gives 25 flags, indices 0 to 24.
     ''' </summary>
-    Private Fkey(24) As Boolean
+    Private Fkey(cntFkeyPanel.cntFkeyPanel.C_intMAX) As Boolean
     Private mblnChk_Cancel As Boolean    '取消処理かの Flag
     Private mblnERR_On As Boolean '条件でのエラー有りのフラグ
     Private mblnFButton_On As Boolean 'F7○クリック後のチェック
@@ -839,20 +839,20 @@ Partial Public Class mFrmH8110MT
     '**********************************************************
     Private Sub sub画面初期化()
 
-        Fkey(1) = True
-        Fkey(3) = True
+        Fkey(F終了) = True
+        Fkey(F中止) = True
 
         'Key5でフリーモードに切り替える。＋＋＋＞ 177
-        Fkey(5) = True
-        Fkey(6) = True
-        Fkey(7) = True
-        Fkey(8) = True
+        Fkey(Fフリー) = True
+        Fkey(F新規) = True
+        Fkey(F変更) = True
+        Fkey(F削除) = True
 
-        Fkey(9) = False
-        Fkey(11) = False
-        Fkey(12) = False
-        Fkey(13) = False
-        Fkey(17) = False
+        Fkey(F出力) = False
+        Fkey(F検索) = False
+        Fkey(F実行) = False
+        Fkey(F担当) = False
+        Fkey(F設定) = False
 
         '画面⇔項目の連動性
         mint処理区分 = フリー
@@ -987,16 +987,16 @@ Partial Public Class mFrmH8110MT
     '*　戻　り値： None
     '*　互換性　： Solution  HH8010/cntFkey_Down
     '**********************************************************
-    Private Sub CntFP_cntFkey_Down(ByVal e As Integer) Handles CntFP.cntFkey_Down
+    Private Sub CntFP_cntFkey_Down(ByVal intKey As Integer) Handles CntFP.cntFkey_Down
 
         'F1キーが押された場合の処理
-        If e = 1 Then
+        If intKey = F終了 Then
             Me.Close()
             Exit Sub
         End If
 
         'F3キーが押された場合の処理
-        If e = 3 Then
+        If intKey = F中止 Then
 
             '***********************************************************************************
             Call subResetErr() '警告はあるかも知れないが....先にエラーチェックを解除しておく
@@ -1006,7 +1006,7 @@ Partial Public Class mFrmH8110MT
         End If
 
         'F5キーが押された場合の処理
-        If e = 5 Then
+        If intKey = Fフリー Then
 
             ' F5 to F8 select modes 0 to 3 (free, new, change, delete).
             mint処理区分 = フリー
@@ -1015,21 +1015,21 @@ Partial Public Class mFrmH8110MT
             Exit Sub
         End If
         'F6キーが押された場合の処理
-        If e = 6 Then
+        If intKey = F新規 Then
 
             mint処理区分 = 新規
             Call sub処理区分画面設定()
             Exit Sub
         End If
         'F7キーが押された場合の処理
-        If e = 7 Then
+        If intKey = F変更 Then
 
             mint処理区分 = 変更
             Call sub処理区分画面設定()
             Exit Sub
         End If
         'F8キーが押された場合の処理
-        If e = 8 Then
+        If intKey = F削除 Then
 
             mint処理区分 = 削除
             Call sub処理区分画面設定()
@@ -1037,7 +1037,7 @@ Partial Public Class mFrmH8110MT
         End If
 
         'F9キーが押された場合の処理
-        If e = 9 Then
+        If intKey = F出力 Then
             Dim intCnt As Integer
             Dim frmOUT As New frmYOSAN_Out.mFrmYOSAN_OUT
 
@@ -1061,8 +1061,8 @@ Partial Public Class mFrmH8110MT
 
                 .mblnInCond2_Flag = True
                 .mstrInCond2_Name = "区分:"
-                .mlngInCond2_From = 1
-                .mlngInCond2_To = 5
+                .mlngInCond2_From = C_int部門
+                .mlngInCond2_To = C_intバイヤー
 
                 .ShowDialog()
                 frmOUT = Nothing
@@ -1073,7 +1073,7 @@ Partial Public Class mFrmH8110MT
         End If
 
         'F11キーが押された場合の処理 担当者
-        If e = 11 Then
+        If intKey = F検索 Then
 
             ' Item 15 is passed as the Home-key item number.
             Call subHome_Key_Down(15)
@@ -1081,7 +1081,7 @@ Partial Public Class mFrmH8110MT
         End If
 
         'F12キーが押された場合の処理
-        If e = 12 Then
+        If intKey = F実行 Then
 
             '***********************************************************************************
             Call subResetErr() 'エラー項目のリセットで判定
@@ -1099,8 +1099,6 @@ Partial Public Class mFrmH8110MT
             Exit Sub
 
         End If
-
-        e = 0
 
     End Sub
 #End Region
@@ -1205,8 +1203,8 @@ Partial Public Class mFrmH8110MT
                     .mlngInCond1_To = 99999
                     .mblnInCond2_Flag = True        '        "" caption
                     .mstrInCond2_Name = "区分"
-                    .mlngInCond2_From = 1
-                    .mlngInCond2_To = 3
+                    .mlngInCond2_From = C_int部門
+                    .mlngInCond2_To = C_int担当者
                     .mlngInCond3_From = gintDate_F
                     .mlngInCond3_To = gintDate_T
                     .mintInMode = 0
@@ -1547,18 +1545,18 @@ Partial Public Class mFrmH8110MT
             Call sub処理区分画面設定()
             ' The Fkey flags must be set before subFkey_Function, which applies them to the
             ' function keys.
-            Fkey(3) = True
-            Fkey(7) = True
-            Fkey(8) = True
-            Fkey(12) = True
+            Fkey(F中止) = True
+            Fkey(F変更) = True
+            Fkey(F削除) = True
+            Fkey(F実行) = True
 
-            Fkey(1) = False
-            Fkey(5) = False
-            Fkey(6) = False
-            Fkey(9) = False
-            Fkey(11) = False
-            Fkey(13) = False
-            Fkey(17) = False
+            Fkey(F終了) = False
+            Fkey(Fフリー) = False
+            Fkey(F新規) = False
+            Fkey(F出力) = False
+            Fkey(F検索) = False
+            Fkey(F担当) = False
+            Fkey(F設定) = False
 
             subFkey_Function()
             mblnERR_On = False
@@ -1584,18 +1582,18 @@ Partial Public Class mFrmH8110MT
             mint処理区分 = 新規
             Call sub処理区分画面設定()
 
-            Fkey(3) = True
-            Fkey(12) = True
+            Fkey(F中止) = True
+            Fkey(F実行) = True
 
-            Fkey(1) = False
-            Fkey(5) = False
-            Fkey(6) = False
-            Fkey(7) = False
-            Fkey(8) = False
-            Fkey(9) = False
-            Fkey(11) = False
-            Fkey(13) = False
-            Fkey(17) = False
+            Fkey(F終了) = False
+            Fkey(Fフリー) = False
+            Fkey(F新規) = False
+            Fkey(F変更) = False
+            Fkey(F削除) = False
+            Fkey(F出力) = False
+            Fkey(F検索) = False
+            Fkey(F担当) = False
+            Fkey(F設定) = False
 
             mblnERR_On = False
             txtTENPO.Enabled = False
