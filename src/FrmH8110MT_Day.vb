@@ -140,7 +140,7 @@ Public Class FrmH8110MT_Day
         mblnChk_Cancel = False
 
         txtTENPO.Text = Format(gintTENPO, "0")
-        txtTenpoNM.Text = CStr(gstrTENPONM)
+        txtTenpoNM.Text = gstrTENPONM
 
         txtYYYYMM.Text = Format(gintYYYYMM, "####/##")
 
@@ -159,7 +159,7 @@ Public Class FrmH8110MT_Day
         End Select
 
         txtCD.Text = Format(glngCD, "0")
-        txtCDNM.Text = CStr(gstrCDNM)
+        txtCDNM.Text = gstrCDNM
         CntHP.mcntHP_Disp()
 
         ' Rows are cleared before the period's rows are rebuilt.

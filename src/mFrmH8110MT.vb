@@ -1961,7 +1961,7 @@ Partial Public Class mFrmH8110MT
         ' The dialog runs modally. The output table and gintRowCo are read only after it closes.
         FrmFrm集計明細.ShowDialog()
         gDBTable1 = FrmFrm集計明細.gudtOutTable_1
-        mdecRec_Cnt_U = CType(FrmFrm集計明細.gintRowCo, Decimal)
+        mdecRec_Cnt_U = FrmFrm集計明細.gintRowCo
 
         ' This clears only the local reference. The shared gFrm集計明細 is reused by the next step.
         FrmFrm集計明細 = Nothing
@@ -2012,7 +2012,7 @@ Partial Public Class mFrmH8110MT
 
         FrmFrm集計明細.ShowDialog()
         gDBTable2 = FrmFrm集計明細.gudtOutTable_2
-        mdecRec_Cnt_S = CType(FrmFrm集計明細.gintRowCo, Decimal)
+        mdecRec_Cnt_S = FrmFrm集計明細.gintRowCo
 
         FrmFrm集計明細 = Nothing
     End Sub
@@ -2084,7 +2084,7 @@ Partial Public Class mFrmH8110MT
 
         FrmFrm集計明細.ShowDialog()
         gDBTable3 = FrmFrm集計明細.gudtOutTable_3
-        mdecRec_Cnt_Z = CType(FrmFrm集計明細.gintRowCo, Decimal)
+        mdecRec_Cnt_Z = FrmFrm集計明細.gintRowCo
 
         FrmFrm集計明細 = Nothing
     End Sub
@@ -2376,7 +2376,7 @@ Partial Public Class mFrmH8110MT
 
         FrmFrm集計明細.ShowDialog()
         gDBTable1 = FrmFrm集計明細.gudtOutTable_1
-        mdecRec_Cnt_U = CType(FrmFrm集計明細.gintRowCo, Decimal)
+        mdecRec_Cnt_U = FrmFrm集計明細.gintRowCo
 
         FrmFrm集計明細 = Nothing
     End Sub
@@ -2420,7 +2420,7 @@ Partial Public Class mFrmH8110MT
 
         FrmFrm集計明細.ShowDialog()
         gDBTable2 = FrmFrm集計明細.gudtOutTable_2
-        mdecRec_Cnt_S = CType(FrmFrm集計明細.gintRowCo, Decimal)
+        mdecRec_Cnt_S = FrmFrm集計明細.gintRowCo
 
         FrmFrm集計明細 = Nothing
     End Sub
@@ -2487,7 +2487,7 @@ Partial Public Class mFrmH8110MT
 
         FrmFrm集計明細.ShowDialog()
         gDBTable3 = FrmFrm集計明細.gudtOutTable_3
-        mdecRec_Cnt_Z = CType(FrmFrm集計明細.gintRowCo, Decimal)
+        mdecRec_Cnt_Z = FrmFrm集計明細.gintRowCo
 
         FrmFrm集計明細 = Nothing
     End Sub
@@ -2502,31 +2502,31 @@ Partial Public Class mFrmH8110MT
         Dim pk(1) As DataColumn
         pk(0) = gdtbYosan.Columns.Add("CD", GetType(Long))                                     'CD
         pk(1) = gdtbYosan.Columns.Add("DATE", GetType(Integer))                                     '日付
-        gdtbYosan.Columns("CD").DefaultValue = CType(0, Long)
-        gdtbYosan.Columns("DATE").DefaultValue = CType(0, Integer)
+        gdtbYosan.Columns("CD").DefaultValue = 0L
+        gdtbYosan.Columns("DATE").DefaultValue = 0
         ' CD and DATE together form the key, so adding a second row with the same pair throws.
         gdtbYosan.PrimaryKey = pk
         ' *** 通常項目 ***
         gdtbYosan.Columns.Add("NAME", GetType(String))                                     '名称
-        gdtbYosan.Columns("NAME").DefaultValue = CType("", String)
+        gdtbYosan.Columns("NAME").DefaultValue = ""
         gdtbYosan.Columns.Add("LINE", GetType(Integer))                                     '通算;
-        gdtbYosan.Columns("LINE").DefaultValue = CType(0, Integer)
+        gdtbYosan.Columns("LINE").DefaultValue = 0
         gdtbYosan.Columns.Add("YOUBI", GetType(Integer))                                     '曜日
-        gdtbYosan.Columns("YOUBI").DefaultValue = CType(0, Integer)
+        gdtbYosan.Columns("YOUBI").DefaultValue = 0
         gdtbYosan.Columns.Add("URIAGE", GetType(Decimal))                                     '売上金額
-        gdtbYosan.Columns("URIAGE").DefaultValue = CType(0, Decimal)
+        gdtbYosan.Columns("URIAGE").DefaultValue = 0D
         gdtbYosan.Columns.Add("SIIRE", GetType(Decimal))                                     '仕入金額
-        gdtbYosan.Columns("SIIRE").DefaultValue = CType(0, Decimal)
+        gdtbYosan.Columns("SIIRE").DefaultValue = 0D
         gdtbYosan.Columns.Add("ARARI", GetType(Decimal))                                     '粗利額
-        gdtbYosan.Columns("ARARI").DefaultValue = CType(0, Decimal)
+        gdtbYosan.Columns("ARARI").DefaultValue = 0D
         gdtbYosan.Columns.Add("ZAIKO", GetType(Decimal))                                     '在庫金額
-        gdtbYosan.Columns("ZAIKO").DefaultValue = CType(0, Decimal)
+        gdtbYosan.Columns("ZAIKO").DefaultValue = 0D
         gdtbYosan.Columns.Add("ARITU", GetType(Decimal))                                     '粗利率
-        gdtbYosan.Columns("ARITU").DefaultValue = CType(0, Decimal)
+        gdtbYosan.Columns("ARITU").DefaultValue = 0D
         gdtbYosan.Columns.Add("FLAG", GetType(Boolean))                                     '0:予算書, 1:First処理
-        gdtbYosan.Columns("FLAG").DefaultValue = CType(False, Boolean)
+        gdtbYosan.Columns("FLAG").DefaultValue = False
         gdtbYosan.Columns.Add("BAIHEN", GetType(Decimal))                                     '売変額ロス額
-        gdtbYosan.Columns("BAIHEN").DefaultValue = CType(0, Decimal)
+        gdtbYosan.Columns("BAIHEN").DefaultValue = 0D
 
     End Sub
 
@@ -2604,7 +2604,7 @@ Partial Public Class mFrmH8110MT
         ' Table number 1 was chosen above, so the result arrives in table slot 1 even though it is
         ' stored as the fourth table.
         gDBTable4 = FrmFrm集計明細.gudtOutTable_1
-        mdecRec_Cnt_B = CType(FrmFrm集計明細.gintRowCo, Decimal)
+        mdecRec_Cnt_B = FrmFrm集計明細.gintRowCo
 
         FrmFrm集計明細 = Nothing
     End Sub
@@ -2624,7 +2624,7 @@ Partial Public Class mFrmH8110MT
 
         ' The entry is expected as yyyy/MM; removing the slash yields a yyyyMM integer, and
         ' non-numeric text makes CInt throw.
-        W_intYM = CInt(Replace(CStr(txtYYYYMM.Text), "/", ""))
+        W_intYM = CInt(Replace(txtYYYYMM.Text, "/", ""))
 
         '***** 取得中メッセージ ****:
         With CntFP
@@ -2747,8 +2747,8 @@ Partial Public Class mFrmH8110MT
         gobjBUMON.mintKaisya = gintIni会社
 
         ' This range spans every department code; suppliers and staff use wider ranges below.
-        gobjBUMON.mintCD_from = CInt("1")
-        gobjBUMON.mintCD_to = CInt("99999")
+        gobjBUMON.mintCD_from = 1
+        gobjBUMON.mintCD_to = 99999
 
         gobjBUMON.fncBUMON_Select(gintMAXCD)
 
@@ -2765,8 +2765,8 @@ Partial Public Class mFrmH8110MT
         gobjSIIRE.sub_Clear_All()
         gobjSIIRE.mintKAISYA = gintIni会社
 
-        gobjSIIRE.mintCD_from = CInt("1")
-        gobjSIIRE.mintCD_to = CInt("999999")
+        gobjSIIRE.mintCD_from = 1
+        gobjSIIRE.mintCD_to = 999999
 
         gobjSIIRE.fncSIIRE_Select(gintMAXCD)
 
@@ -2782,8 +2782,8 @@ Partial Public Class mFrmH8110MT
         gobjTANTO.sub_Clear_All()
         gobjTANTO.mintKAISYA = gintIni会社
 
-        gobjTANTO.mlngCD_from = CInt("1")
-        gobjTANTO.mlngCD_to = CInt("999999999")
+        gobjTANTO.mlngCD_from = 1
+        gobjTANTO.mlngCD_to = 999999999
 
         gobjTANTO.fncTANTO_Select(gintMAXCD)
 
@@ -2832,7 +2832,7 @@ Partial Public Class mFrmH8110MT
         W_str = ""
 
         ' Both ends count: from the 1st to the 30th, Subtract gives 29 days, plus one is 30.
-        intDay_Co = CInt(dtme_Date.Subtract(dtmS_Date).Days) + 1
+        intDay_Co = dtme_Date.Subtract(dtmS_Date).Days + 1
         gintDay_Co = intDay_Co
 
         ' Each code gets intDay_Co day rows followed by one summary row, so the table holds
@@ -2844,23 +2844,23 @@ Partial Public Class mFrmH8110MT
             Select Case gintKUBN
                 Case C_int部門
                     lngCode = gobjBUMON.mudtBUMON(intCnt).mintCD
-                    W_str = CStr(gobjBUMON.mudtBUMON(intCnt).mstrNM)
+                    W_str = gobjBUMON.mudtBUMON(intCnt).mstrNM
                 Case C_int仕入先
                     lngCode = gobjSIIRE.mudtSIIRE(intCnt).mintCD
-                    W_str = CStr(gobjSIIRE.mudtSIIRE(intCnt).mstrNM)
+                    W_str = gobjSIIRE.mudtSIIRE(intCnt).mstrNM
                 Case C_int担当者
                     lngCode = gobjTANTO.mudtTANTO(intCnt).mlngCD
-                    W_str = CStr(gobjTANTO.mudtTANTO(intCnt).mstrNM)
+                    W_str = gobjTANTO.mudtTANTO(intCnt).mstrNM
                 Case C_int店舗
                     ' Store mode keys its single row with code 0 and the store's name.
                     lngCode = 0
                     W_str = "店舗"
                     lngCode = 0
-                    W_str = CStr(gobjTENPO.mudtTENPO(intCnt).mstrNM)
+                    W_str = gobjTENPO.mudtTENPO(intCnt).mstrNM
 
                 Case C_intバイヤー
                     lngCode = gobjTANTO.mudtTANTO(intCnt).mlngCD
-                    W_str = CStr(gobjTANTO.mudtTANTO(intCnt).mstrNM)
+                    W_str = gobjTANTO.mudtTANTO(intCnt).mstrNM
             End Select
 
             For intLine = 0 To intDay_Co - 1
@@ -3170,10 +3170,10 @@ Partial Public Class mFrmH8110MT
                 mblnERR_On = False
                 If dtbTable.Rows.Count = 0 Then
                     'メッセージ
-                    sub判定_Noget(gintTENPO, CInt(Replace(CStr(txtYYYYMM.Text), "/", "")))
+                    sub判定_Noget(gintTENPO, CInt(Replace(txtYYYYMM.Text, "/", "")))
                 Else
                     'メッセージ
-                    sub判定_Get(gintTENPO, CInt(Replace(CStr(txtYYYYMM.Text), "/", "")))
+                    sub判定_Get(gintTENPO, CInt(Replace(txtYYYYMM.Text, "/", "")))
                 End If
 
                 If mblnERR_On = True Then
