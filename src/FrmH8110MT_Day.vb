@@ -395,11 +395,9 @@ NextRec:
             MrsYosan_Day(0, "BAIHEN").Value = Format(gdecBAIHEN, "#,##0")
         End If
 
-        Dim blnRet As Boolean
-
         ' The check runs on opening so any mismatch between days and month is shown by message at
         ' once. The result is not used here.
-        blnRet = Fnc日別内容_Check()
+        Call Fnc日別内容_Check()
 
     End Sub
 #End Region
@@ -512,11 +510,9 @@ NextRec:
         Dim intRow As Integer
 
         Dim curTotal As Decimal
-        Dim intRowIndex As Integer
         Dim strColName As String
 
-        ' Row index and column are taken from the current cell, not from the event arguments.
-        intRowIndex = MrsYosan_Day.CurrentRow.Index
+        ' The column is taken from the current cell, not from the event arguments.
         strColName = MrsYosan_Day.CurrentCell.Name
 
         ' Totals are not recomputed while the pointer is over the function key panel. The flag is

@@ -742,10 +742,7 @@ Partial Public Class mFrmH8110MT
     '*　互換性　： Solution  HH8010/subSet_DISPLAY_Value
     '**********************************************************
     Private Sub sub画面項目セット処理()
-        Dim intMAXcnt As Integer
-        Dim intLINK As Integer
         Dim intCnt As Integer
-        intLINK = 0
 
         intCnt = 2
 
@@ -785,7 +782,7 @@ Partial Public Class mFrmH8110MT
         'ラベル設定
         lblKUBN.Visible = True
         lblKUBN.Text = mudt項目Data(intCnt).mstrName
-        lblKUBN.Top = mudt項目Data(intCnt).mintLine + intLINK
+        lblKUBN.Top = mudt項目Data(intCnt).mintLine
         lblKUBN.Left = mudt項目Data(intCnt).mintPos1
         lblKUBN.Width = 107
         lblKUBN.Height = 22
@@ -797,7 +794,7 @@ Partial Public Class mFrmH8110MT
         'ラベル設定
         lblYYYYMM.Visible = True
         lblYYYYMM.Text = mudt項目Data(intCnt).mstrName
-        lblYYYYMM.Top = mudt項目Data(intCnt).mintLine + intLINK
+        lblYYYYMM.Top = mudt項目Data(intCnt).mintLine
         lblYYYYMM.Left = mudt項目Data(intCnt).mintPos1
         lblYYYYMM.Width = 107
         lblYYYYMM.Height = 22
@@ -815,9 +812,7 @@ Partial Public Class mFrmH8110MT
         mbln有効(intCnt) = True
 
         '-------------------------------------------------------------------
-        intMAXcnt = 10
-
-        For intCnt = 5 To intMAXcnt
+        For intCnt = 5 To 10
 
             ' mbln有効 must have an upper bound of at least 10.
             mbln有効(intCnt) = True  'True:有効 False:無効
@@ -931,7 +926,6 @@ Partial Public Class mFrmH8110MT
     '**********************************************************
     Private Sub Frm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Dim intTAG1 As Integer
-        Dim strHome As String
 
         'KeyDown の時 Shiftｷｰが押されていたらShift用のファンクションキーを表示する
         If e.KeyCode = Windows.Forms.Keys.ShiftKey Then
@@ -954,7 +948,6 @@ Partial Public Class mFrmH8110MT
             ' A control with no Tag converts to 0, so mudt項目Data(0).mintHome decides for it. Only
             ' items with mintHome above 0 get the Home-key lookup.
             intTAG1 = CType(ActiveControl.Tag, Integer)
-            strHome = Nothing
             If mudt項目Data(intTAG1).mintHome > 0 Then
                 Call subHome_Key_Down(intTAG1)
             End If
@@ -1613,7 +1606,6 @@ Partial Public Class mFrmH8110MT
     Private Sub MrsYosan_CellValidated(sender As Object, e As CellEventArgs) Handles MrsYosan.CellValidated
         Dim lngLine As Integer
         Dim strName As String
-        Dim lngNO As Long
         Dim i As Integer
         Dim decDATA1 As Decimal
         Dim decDATA2 As Decimal
@@ -1622,7 +1614,6 @@ Partial Public Class mFrmH8110MT
         lngLine = MrsYosan.CurrentRow.Index
         strName = MrsYosan.CurrentCell.Name
         i = 0
-        lngNO = 0
         decDATA1 = 0
         decDATA2 = 0
 
@@ -1829,7 +1820,6 @@ Partial Public Class mFrmH8110MT
     End Sub
     Private Sub sub店舗変換_Get()
         Dim strSQL As String = ""
-        Dim strSQL2 As String = ""
 
         strSQL = ""
         strSQL = strSQL & "SELECT "
@@ -4063,7 +4053,6 @@ Partial Public Class mFrmH8110MT
         Dim dcKEY(0) As DataColumn
         Dim strSQL As String = ""
 
-        dcKEY = New DataColumn(0) {}
         ' The schema is built only on the first call and reused after that. CD is the primary key,
         ' so the table keeps at most one row per code.
         If gdtbBUMON.Columns.Count = 0 Then
@@ -4085,7 +4074,6 @@ Partial Public Class mFrmH8110MT
         Dim dcKEY(0) As DataColumn
         Dim strSQL As String = ""
 
-        dcKEY = New DataColumn(0) {}
         ' The schema is built once, keyed on CD, as in subGetBUMON_NM.
         If gdtbSIIRE.Columns.Count = 0 Then
             dcKEY(0) = gdtbSIIRE.Columns.Add("CD", GetType(Integer))
@@ -4105,7 +4093,6 @@ Partial Public Class mFrmH8110MT
         Dim dcKEY(0) As DataColumn
         Dim strSQL As String = ""
 
-        dcKEY = New DataColumn(0) {}
         ' The schema is built once, keyed on CD, as in subGetBUMON_NM.
         If gdtbTANTO.Columns.Count = 0 Then
             dcKEY(0) = gdtbTANTO.Columns.Add("CD", GetType(Integer))
@@ -4121,7 +4108,6 @@ Partial Public Class mFrmH8110MT
     End Sub
 
     Private Sub sub実行処理()
-        Dim blnRet As Boolean = True
         Dim resDialog As DialogResult
         Dim strMSG As String = ""
         Dim strKUBUN As String = ""
@@ -4319,10 +4305,9 @@ Partial Public Class mFrmH8110MT
 
         Dim c日計在庫 As Decimal
 
-        Dim keys As Object()
         ' Two elements, (CD, DATE), in the order that gdtbYosan's primary key must have for
         ' Rows.Find.
-        ReDim keys(1)
+        Dim keys(1) As Object
 
         Dim foundRows As DataRow
         For intLoopId = 0 To gintYosan_Co - 1
