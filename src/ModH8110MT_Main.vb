@@ -18,7 +18,7 @@ Module ModH8110MT_Main
     Public gintIni端末 As Integer
     Public gstrIni端末名称 As String
     Public glngIni担当者 As Long
-    Public gintInt複数起動 As Integer
+    Public gintIni複数起動 As Integer
 
     '* Profile(b)
     Public gstrIniオラクル As String

@@ -469,7 +469,7 @@ Partial Public Class mFrmH8110MT
         gintIni端末 = gobjCommDB.Xml初期設定.Xml端末
         gstrIni端末名称 = gobjCommDB.Xml初期設定.Xml端末名称
         glngIni担当者 = gobjCommDB.Xml初期設定.Xml担当者
-        gintInt複数起動 = gobjCommDB.Xml初期設定.Xml複数起動
+        gintIni複数起動 = gobjCommDB.Xml初期設定.Xml複数起動
 
         gstrIniオラクル = gobjCommDB.Xml初期設定.Xmlオラクル
 
@@ -1356,9 +1356,9 @@ Partial Public Class mFrmH8110MT
     Private Sub subTextBox_LostFocus(sender As Object, e As EventArgs) Handles txtTENPO.LostFocus, txtYYYYMM.LostFocus, txtKUBN.LostFocus
         Dim intChk_No As Integer
         Dim txtBox As NnsTextBox.NnsTextBox
-        Dim intIX As Integer = 2
-        Dim intDX As Integer = 3
-        Dim intDX_X As Integer = 4
+        Dim intTAG_TENPO As Integer = 2
+        Dim intTAG_KUBN As Integer = 3
+        Dim intTAG_YYYYMM As Integer = 4
 
         '********************************
         ' TAG値の取得
@@ -1380,11 +1380,11 @@ Partial Public Class mFrmH8110MT
         '対象TAG値のアイテムの項目処理実行
         '********************************
         Select Case intChk_No
-            Case intIX
+            Case intTAG_TENPO
                 subTENPO_Get(False)
-            Case intDX
+            Case intTAG_KUBN
                 subKUBN_Get(False)
-            Case intDX_X
+            Case intTAG_YYYYMM
                 subYMD_Get(False)
                 ' Leaving the month loads the budget, so the store and category must already be
                 ' set. A month that the box has flagged is not loaded.
@@ -3296,7 +3296,7 @@ Partial Public Class mFrmH8110MT
     '***************************************************************
     ' 一覧表用データー取得（取得用  =>　print）
     '***************************************************************
-    Private Function subBumon_Yosan() As Boolean
+    Private Sub subBumon_Yosan()
 
         '***** 取得中メッセージ ****
         With CntFP
@@ -3348,7 +3348,7 @@ Partial Public Class mFrmH8110MT
         '=====================================================================================
         SubZANNEN_BAIHEN_Get()
 
-    End Function
+    End Sub
     '***************************************************************
     '　売上＋粗利取得
     '***************************************************************
@@ -3588,7 +3588,7 @@ Partial Public Class mFrmH8110MT
     ''' Runs the sales, purchase and inventory fetches for the supplier budget in that order. The
     ''' bar is set to steps 6 to 9 before each step so the user sees progress.
     ''' </summary>
-    Private Function subSIIRE_Yosan() As Boolean
+    Private Sub subSIIRE_Yosan()
 
 
 
@@ -3627,7 +3627,7 @@ Partial Public Class mFrmH8110MT
         Call SubZANNEN_BAIHEN_Get()
 
 
-    End Function
+    End Sub
     ''' <summary>
     ''' Loads receivables for the store and the supplier code range, from the start date to the end
     ''' date, into gDBTable1.
@@ -3813,7 +3813,7 @@ Partial Public Class mFrmH8110MT
     ''' Same order and progress steps as subSIIRE_Yosan, but every fetch is limited by the staff
     ''' code range.
     ''' </summary>
-    Private Function subTANTO_Yosan() As Boolean
+    Private Sub subTANTO_Yosan()
 
         '担当者
 
@@ -3852,7 +3852,7 @@ Partial Public Class mFrmH8110MT
         Call SubZANNEN_BAIHEN_Get()
 
 
-    End Function
+    End Sub
     ''' <summary>
     ''' Receivables for the store and the staff code range go into gDBTable1.
     ''' </summary>
@@ -4032,9 +4032,9 @@ Partial Public Class mFrmH8110MT
     ''' <summary>
     ''' Only codes 1 to 3 load a name list; any other value leaves every list unchanged.
     ''' </summary>
-    Private Sub subGetNM(ByVal gintKUBN As Integer)
+    Private Sub subGetNM(ByVal intKUBN As Integer)
 
-        Select Case gintKUBN
+        Select Case intKUBN
 
             Case C_int部門
                 Call subGetBUMON_NM()
