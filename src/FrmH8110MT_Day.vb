@@ -39,7 +39,7 @@ Public Class FrmH8110MT_Day
 
     Private Sub Frm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
 
-        gintMODE = 1        '更新日付を更新する
+        gintMODE = c_日別   '更新日付を更新する
 
         CntHP.mcntHP_Init()
         CntFP.mcntFP_Init()
