@@ -40,6 +40,17 @@ Namespace Global.clsSYSTM
             mudtSYSTM(0).mintSIME = CInt(dtbRead.Rows(0)("SIME"))
             Return True
         End Function
+
+        '**********************************************************
+        '*　処理概要： 会社 intKAISYA の締日で年月度を出す日付管理(会社が読めない時は締日 0 = 月末)
+        '**********************************************************
+        Public Shared Function Fnc日付管理_Get(ByVal cnnOra As OracleConnection, ByVal objCommDB As clsCommDB.mclsCommDB,
+                                             ByVal intKAISYA As Integer) As cls共通.mCls日付管理
+            Dim objSYSTM As New mclsSYSTM With {.mcnnMate = cnnOra, .mobjcommDB = objCommDB}
+            objSYSTM.mudtSYSTM(0).mintKAISYA = intKAISYA
+            objSYSTM.fncシステム_get()
+            Return New cls共通.mCls日付管理 With {.mint締日 = objSYSTM.mudtSYSTM(0).mintSIME}
+        End Function
 #End Region
 
     End Class

@@ -224,11 +224,7 @@ Namespace Global.frmMASTER_GET
         Private Function FncYOSAN_List() As Boolean
             Dim lst一覧 As New SortedList(Of Long, String)      '年月度 * 100000 + 店舗 → 店舗名
 
-            '年月度は会社の締日で決まる
-            Dim objSYSTM As New clsSYSTM.mclsSYSTM With {.mcnnMate = mcnnMate, .mobjcommDB = mobjCmn}
-            objSYSTM.mudtSYSTM(0).mintKAISYA = mintInKaisya
-            objSYSTM.fncシステム_get()
-            Dim obj日付 As New cls共通.mCls日付管理 With {.mint締日 = objSYSTM.mudtSYSTM(0).mintSIME}
+            Dim obj日付 As cls共通.mCls日付管理 = clsSYSTM.mclsSYSTM.Fnc日付管理_Get(mcnnMate, mobjCmn, mintInKaisya)
             Dim dtbRead As DataTable = mobjCmn.pfcSQL_Read(mcnnMate, "frmMASTER_GET.FncYOSAN_List",
                 "SELECT DISTINCT Y.TENPO, Y.YMD, T.NM FROM YOSAN Y LEFT JOIN TENPO T ON T.KAISYA = Y.KAISYA AND T.CD = Y.TENPO" &
                 " WHERE Y.KAISYA = :KAISYA", New OracleParameter("KAISYA", mintInKaisya))

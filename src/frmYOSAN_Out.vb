@@ -158,11 +158,7 @@ Namespace Global.frmYOSAN_Out
                 lblMSG.Text = "データベースに接続できませんでした。"
                 Return False
             End If
-            '年月度は会社の締日で決まる
-            Dim objSYSTM As New clsSYSTM.mclsSYSTM With {.mcnnMate = objCommDB.mcnnMate, .mobjcommDB = objCommDB}
-            objSYSTM.mudtSYSTM(0).mintKAISYA = mintInKaisya
-            objSYSTM.fncシステム_get()
-            Dim obj日付 As New cls共通.mCls日付管理 With {.mint締日 = objSYSTM.mudtSYSTM(0).mintSIME}
+            Dim obj日付 As cls共通.mCls日付管理 = clsSYSTM.mclsSYSTM.Fnc日付管理_Get(objCommDB.mcnnMate, objCommDB, mintInKaisya)
             '条件の無い変数は Nothing(渡さない)
             Dim dtbRead As DataTable = objCommDB.pfcSQL_Read(objCommDB.mcnnMate, "frmYOSAN_Out.fnc一覧取得", strSQL,
                 New OracleParameter("KAISYA", mintInKaisya),
